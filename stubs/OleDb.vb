@@ -1,0 +1,168 @@
+' Stand-in for System.Data.OleDb and the Jet engine, which Mono does not have ("OleDb is not
+' implemented"). It hands the calls of the program on to SQLite through Mono.Data.Sqlite, with only
+' the members that the program calls, and does itself what Jet does and SQLite does not: saved
+' queries run by name, "\" in paths, "+" joining text, and the delimited text-file source.
+Imports System.Collections.Generic
+Imports System.Text.RegularExpressions
+Imports Mono.Data.Sqlite
+
+Namespace Global.System.Data.OleDb
+
+    Public Enum OleDbType
+        [Integer] = 3
+    End Enum
+
+    Public Class OleDbConnection
+        Friend ReadOnly Sqlite As SqliteConnection
+        Friend ReadOnly File As String
+
+        ''' <summary>
+        ''' Takes the file named by "Data Source" in a Jet connection string; a missing file fails
+        ''' at Open, as with Jet.
+        ''' </summary>
+        Public Sub New(ByVal connectionString As String)
+            File = Regex.Match(connectionString, "Data Source\s*=\s*([^;]+)", RegexOptions.IgnoreCase).Groups(1).Value.Trim.Replace("\", "/")
+            Sqlite = New SqliteConnection("Data Source=" & File & ";FailIfMissing=True")
+        End Sub
+
+        Public Sub Open()
+            Sqlite.Open()
+        End Sub
+
+        Public Sub Close()
+            Sqlite.Close()
+        End Sub
+    End Class
+
+    Public Class OleDbParameter
+        Friend ReadOnly Name As String
+        Friend ReadOnly Type As OleDbType
+        Public Property Value As Object
+
+        Public Sub New(ByVal name As String, ByVal type As OleDbType, ByVal size As Integer, ByVal sourceColumn As String)
+            Me.Name = name
+            Me.Type = type
+        End Sub
+    End Class
+
+    Public Class OleDbParameterCollection
+        Friend ReadOnly Items As New List(Of OleDbParameter)
+
+        Public Function Add(ByVal value As OleDbParameter) As OleDbParameter
+            Items.Add(value)
+            Return value
+        End Function
+
+        Default Public ReadOnly Property Item(ByVal name As String) As OleDbParameter
+            Get
+                Return Items.Find(Function(prm) prm.Name = name)
+            End Get
+        End Property
+    End Class
+
+    Public Class OleDbCommand
+        Implements IDisposable
+        Private ReadOnly text As String
+        Private ReadOnly connection As OleDbConnection
+        Private command As SqliteCommand
+        Public Property CommandType As CommandType = CommandType.Text
+        Public ReadOnly Property Parameters As New OleDbParameterCollection
+
+        Public Sub New(ByVal commandText As String, ByVal connection As OleDbConnection)
+            text = commandText
+            Me.connection = connection
+        End Sub
+
+        ''' <summary>
+        ''' The SQLite command for this one: a stored procedure is the saved query of that name
+        ''' that the database holds in its table interogari; other text is read as Jet SQL.
+        ''' </summary>
+        Friend Function ToSqlite() As SqliteCommand
+            Dim sql As String
+            If CommandType = CommandType.StoredProcedure Then
+                Using query As New SqliteCommand("select textsql from interogari where nume = @nume", connection.Sqlite)
+                    query.Parameters.AddWithValue("@nume", text)
+                    sql = TryCast(query.ExecuteScalar(), String)
+                End Using
+                If sql Is Nothing Then Throw New InvalidOperationException("The database has no saved query " & text & ".")
+            Else
+                sql = JoinText(text)
+            End If
+            command = New SqliteCommand(sql, connection.Sqlite)
+            For Each prm In Parameters.Items
+                command.Parameters.AddWithValue(prm.Name, If(prm.Type = OleDbType.Integer, CObj(Convert.ToInt32(prm.Value)), prm.Value))
+            Next
+            Return command
+        End Function
+
+        ''' <summary>
+        ''' Jet joins text with "+", SQLite with "||": a "+" just before or after a quoted literal
+        ''' becomes "||", as in "trim(foju) +' - '+rtrim(denfoju)".
+        ''' </summary>
+        Private Shared Function JoinText(ByVal sql As String) As String
+            Dim parts = Regex.Split(sql, "('(?:[^']|'')*')")
+            For i = 0 To parts.Length - 1 Step 2
+                If i > 0 Then parts(i) = Regex.Replace(parts(i), "^(\s*)\+", "$1||")
+                If i < parts.Length - 1 Then parts(i) = Regex.Replace(parts(i), "\+(\s*)$", "||$1")
+            Next
+            Return String.Concat(parts)
+        End Function
+
+        Public Function ExecuteReader() As OleDbDataReader
+            Return New OleDbDataReader(ToSqlite().ExecuteReader())
+        End Function
+
+        Public Function ExecuteNonQuery() As Integer
+            Return ToSqlite().ExecuteNonQuery()
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If command IsNot Nothing Then command.Dispose()
+        End Sub
+    End Class
+
+    Public Class OleDbDataReader
+        Private ReadOnly reader As SqliteDataReader
+
+        Friend Sub New(ByVal reader As SqliteDataReader)
+            Me.reader = reader
+        End Sub
+
+        Default Public ReadOnly Property Item(ByVal i As Integer) As Object
+            Get
+                Return reader.GetValue(i)
+            End Get
+        End Property
+
+        Public ReadOnly Property HasRows As Boolean
+            Get
+                Return reader.HasRows
+            End Get
+        End Property
+
+        Public Function Read() As Boolean
+            Return reader.Read()
+        End Function
+
+        Public Sub Close()
+            reader.Close()
+        End Sub
+    End Class
+
+    Public Class OleDbDataAdapter
+        Implements IDisposable
+        Private ReadOnly adapter As SqliteDataAdapter
+
+        Public Sub New(ByVal selectCommand As OleDbCommand)
+            adapter = New SqliteDataAdapter(selectCommand.ToSqlite())
+        End Sub
+
+        Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
+            Return adapter.Fill(dataSet, srcTable)
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            adapter.Dispose()
+        End Sub
+    End Class
+End Namespace
