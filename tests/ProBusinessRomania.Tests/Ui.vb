@@ -1,0 +1,139 @@
+Imports System.Reflection
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Runs the windows for the tests on one thread of their own, on a database made from the
+''' program's schema script and firms.sql, and answers the dialogs and message boxes they open.
+''' </summary>
+Public Module Ui
+    Private marshal As Control
+    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "pbr-tests-" & Guid.NewGuid.ToString("N"))
+
+    Public ReadOnly Property Ro As ParentRo
+        Get
+            Return My.MyProject.Forms.ParentRo
+        End Get
+    End Property
+
+    Public ReadOnly Property En As ParentEn
+        Get
+            Return My.MyProject.Forms.ParentEn
+        End Get
+    End Property
+
+    Private Sub Start()
+        Directory.CreateDirectory(Folder)
+        Dim database = Path.Combine(Folder, "ProBusiness.mdb")
+        Using con As New SqliteConnection("Data Source=" & database)
+            con.Open()
+            For Each script In {"ProBusiness.sql", "firms.sql"}
+                Using command As New SqliteCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, script)), con)
+                    command.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim ready As New ManualResetEvent(False)
+        Dim ui As New Thread(Sub()
+                                 marshal = New Control()
+                                 marshal.CreateControl()
+                                 ' Each window opens its own connection in its Load.
+                                 p.con = Connection(database)
+                                 Ro.Show()
+                                 p.con = Connection(database)
+                                 En.Show()
+                                 ready.Set()
+                                 Application.Run()
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>
+    ''' A Jet connection to the file, of the program's own OleDb type.
+    ''' </summary>
+    Public Function Connection(ByVal file As String) As Object
+        Return Activator.CreateInstance(GetType(p).GetField("con").FieldType, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
+    End Function
+
+    ''' <summary>
+    ''' Runs act on the windows' thread. Each message box that opens meanwhile is closed and its
+    ''' text returned; each other modal form is handed to onDialog.
+    ''' </summary>
+    Public Function Run(ByVal act As Action, Optional ByVal onDialog As Action(Of Form) = Nothing) As List(Of String)
+        SyncLock Folder
+            If marshal Is Nothing Then Start()
+        End SyncLock
+        Dim messages As New List(Of String)
+        Dim failure As Exception = Nothing
+        marshal.Invoke(Sub()
+                           Dim seen As New HashSet(Of Form)
+                           Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                           AddHandler timer.Tick, Sub()
+                                                      For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                                          If seen.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
+                                                          seen.Add(f)
+                                                          Try
+                                                              If f.GetType.Name = "MessageBoxForm" Then
+                                                                  messages.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                                                  f.Close()
+                                                              ElseIf onDialog IsNot Nothing Then
+                                                                  onDialog(f)
+                                                              Else
+                                                                  f.Close()
+                                                              End If
+                                                          Catch ex As Exception
+                                                              failure = ex
+                                                              f.Close()
+                                                          End Try
+                                                      Next
+                                                  End Sub
+                           timer.Start()
+                           Try
+                               act()
+                           Catch ex As Exception
+                               failure = ex
+                           Finally
+                               timer.Stop()
+                           End Try
+                       End Sub)
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        Return messages
+    End Function
+
+    ''' <summary>
+    ''' Calls a private member of a form, as its own events do.
+    ''' </summary>
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(target, args)
+    End Function
+
+    Public Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
+        target.GetType.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(target, value)
+    End Sub
+
+    ''' <summary>
+    ''' The sheet of the current firm, as UmpleLista last wrote it.
+    ''' </summary>
+    Public Function Sheet() As String
+        Return File.ReadAllText(Path.Combine(FileIO.SpecialDirectories.Temp, "file.htm"))
+    End Function
+
+    ''' <summary>
+    ''' The names of the firms the grid of a window lists, in its order.
+    ''' </summary>
+    Public Function Names(ByVal grid As DataGridView) As String()
+        Return Enumerable.Range(0, grid.Rows.Count).Select(Function(j) CStr(grid.Item(2, j).Value)).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Ticks exactly the rows of the grid with the given names.
+    ''' </summary>
+    Public Sub Tick(ByVal grid As DataGridView, ParamArray names() As String)
+        For j = 0 To grid.Rows.Count - 1
+            grid.Item(0, j).Value = names.Contains(CStr(grid.Item(2, j).Value))
+        Next
+    End Sub
+End Module
