@@ -10,6 +10,9 @@ Public Module Ui
     Private marshal As Control
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "pbr-tests-" & Guid.NewGuid.ToString("N"))
 
+    ''' <summary>
+    ''' The default instances of the windows, which are kept per thread: read them in Run only.
+    ''' </summary>
     Public ReadOnly Property Ro As ParentRo
         Get
             Return My.MyProject.Forms.ParentRo

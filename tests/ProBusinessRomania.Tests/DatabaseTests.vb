@@ -1,0 +1,78 @@
+<Collection("windows")>
+Public Class DatabaseTests
+    <Fact>
+    Public Sub TheSheetOfTheCurrentFirmHoldsItsData()
+        Dim messages = Ui.Run(Sub()
+                                  Ro.ToolStripButton16.PerformClick()
+                                  Ro.dg.CurrentCell = Ro.dg.Item(2, 0)
+                                  Dim sheet = Ui.Sheet()
+                                  For Each part In {"Alfa Construct", "Str. Lunga Nr. 5 Bl. A1 Sc. 2 Et. 3 Ap. 14, Bucuresti, Bucuresti, 030123", "<td>021-111</td>", "<td>021-112</td>",
+                                                    "mailto:office@alfa.ro", "mailto:vanzari@alfa.ro", "http://www.alfa.ro", "J/40/1234/2005", "<td>1234567</td>",
+                                                    "<td>200 RON</td>", "<td>1.500.000 RON</td>", "<td>120.000 RON</td>", "<td>25</td>", "(4120) Lucrari de constructii"}
+                                      Assert.Contains(part, sheet)
+                                  Next
+                                  Ro.dg.CurrentCell = Ro.dg.Item(2, 3)
+                                  sheet = Ui.Sheet()
+                                  Assert.Contains("Gama Agro", sheet)
+                                  Assert.DoesNotContain("Nr. inregistrare", sheet)
+                                  Assert.DoesNotContain("Cod fiscal", sheet)
+                                  En.ToolStripButton16.PerformClick()
+                                  En.dg.CurrentCell = En.dg.Item(2, 1)
+                                  sheet = Ui.Sheet()
+                                  For Each part In {"Beta Trans", "Bd. Eroilor Nr. 10, Cluj-Napoca, Cluj, 400129", "Trade register no.", "J/12/55/1999", "<td>8.200.000 RON</td>", "(4941) Transporturi"}
+                                      Assert.Contains(part, sheet)
+                                  Next
+                              End Sub)
+        Assert.Empty(messages)
+    End Sub
+
+    <Fact>
+    Public Sub TheNavigatorAndATypedLetterMoveToAnotherFirm()
+        Ui.Run(Sub()
+                   Ro.ToolStripButton16.PerformClick()
+                   Ro.BindingNavigator2.MoveFirstItem.PerformClick()
+                   Ro.BindingNavigator2.MoveNextItem.PerformClick()
+                   Assert.Contains("Beta Trans", Ui.Sheet())
+                   Ro.BindingNavigator2.MoveLastItem.PerformClick()
+                   Assert.Contains("Gama Agro", Ui.Sheet())
+                   Ro.BindingNavigator2.MovePreviousItem.PerformClick()
+                   Assert.Contains("Delta Soft", Ui.Sheet())
+                   Ui.CallPrivate(Ro, "dg_KeyPress", Ro.dg, New KeyPressEventArgs("B"c))
+                   Assert.Contains("Beta Trans", Ui.Sheet())
+                   Ui.CallPrivate(En, "dg_KeyPress", En.dg, New KeyPressEventArgs("g"c))
+                   Assert.Contains("Gama Agro", Ui.Sheet())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheExportsHoldExactlyTheTickedFirms()
+        For Each english In {False, True}
+            For Each kind In {"txt", "xls", "html"}
+                Dim file = Path.Combine(Ui.Folder, english & "." & kind)
+                Dim messages = Ui.Run(Sub()
+                                          Dim window As Form = If(english, CType(En, Form), Ro)
+                                          Ro.ToolStripButton16.PerformClick()
+                                          En.ToolStripButton16.PerformClick()
+                                          Ui.Tick(If(english, En.dg, Ro.dg), "Alfa Construct", "Delta Soft")
+                                          Ui.SetField(window, "vexp", file)
+                                          Ui.CallPrivate(window, If(kind = "txt", "umpleraporttxt", If(kind = "xls", "umpleraportxls", "umpleraport")))
+                                      End Sub)
+                Assert.Equal({If(english, "Successful export ", "Export reusit")}, messages)
+                Dim text = IO.File.ReadAllText(file)
+                Assert.Contains("Alfa Construct", text)
+                Assert.Contains("Delta Soft", text)
+                Assert.DoesNotContain("Beta Trans", text)
+                Assert.DoesNotContain("Gama Agro", text)
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ExportingWithNothingTickedSaysSoAndOpensNoDialog()
+        Dim messages = Ui.Run(Sub()
+                                  Ui.Tick(Ro.dg)
+                                  Ro.ToolStripButton8.PerformClick()
+                              End Sub, Sub(f) Throw New Exception("a dialog opened: " & f.Text))
+        Assert.Equal({"Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma "}, messages)
+    End Sub
+End Class
