@@ -78,19 +78,23 @@ Public Module Ui
                                                       For Each f In Application.OpenForms.Cast(Of Form).ToList()
                                                           If seen.Contains(f) OrElse Not f.Visible OrElse Not f.Modal Then Continue For
                                                           seen.Add(f)
-                                                          Try
-                                                              If f.GetType.Name = "MessageBoxForm" Then
-                                                                  messages.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-                                                                  f.Close()
-                                                              ElseIf onDialog IsNot Nothing Then
-                                                                  onDialog(f)
-                                                              Else
-                                                                  f.Close()
-                                                              End If
-                                                          Catch ex As Exception
-                                                              failure = ex
-                                                              f.Close()
-                                                          End Try
+                                                          Dim dialog = f
+                                                          ' Answered after this tick, so that the timer goes on for what the answer opens.
+                                                          f.BeginInvoke(New MethodInvoker(Sub()
+                                                                                              Try
+                                                                                                  If dialog.GetType.Name = "MessageBoxForm" Then
+                                                                                                      messages.Add(dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog))
+                                                                                                      dialog.Close()
+                                                                                                  ElseIf onDialog IsNot Nothing Then
+                                                                                                      onDialog(dialog)
+                                                                                                  Else
+                                                                                                      dialog.Close()
+                                                                                                  End If
+                                                                                              Catch ex As Exception
+                                                                                                  failure = ex
+                                                                                                  dialog.Close()
+                                                                                              End Try
+                                                                                          End Sub))
                                                       Next
                                                   End Sub
                            timer.Start()
