@@ -1175,10 +1175,10 @@ Public Class ParentEn
             vLocalAc = vLocalAc & vbTab & drsc(1).ToString.Trim
             vAdresaTAc = vAdresaTAc & vbTab & drsc(2).ToString.Trim & " " & vNr & " " & vBl & " " & vSc & " " & vEt & " " & vAp
             vCodpAc = vCodpAc & vbTab & drsc(8).ToString.Trim
-            vPTAAc = vPTAAc & vbTab & drsc(10).ToString.Trim & drsc(11).ToString.Trim
-            vPFAAc = vPFAAc & vbTab & drsc(12).ToString.Trim & drsc(13).ToString.Trim
-            vEmailAAc = vEmailAAc & vbTab & drsc(14).ToString.Trim
-            vWebAAc = vWebAAc & vbTab & drsc(15).ToString.Trim
+            vPTAAc = vPTAAc & vbTab & drsc(9).ToString.Trim
+            vPFAAc = vPFAAc & vbTab & drsc(10).ToString.Trim
+            vEmailAAc = vEmailAAc & vbTab & drsc(11).ToString.Trim
+            vWebAAc = vWebAAc & vbTab & drsc(12).ToString.Trim
           Loop
           drsc.Close()
           If vJudetAc.Trim = String.Empty Then
@@ -1265,7 +1265,7 @@ Public Class ParentEn
             Else
               vEmailCAc = vEmailCAc
             End If
-            vContactAc = vContactAc & drssc(0).ToString.Trim & vFunctiaAc
+            vContactAc = vContactAc & vbTab & drssc(0).ToString.Trim & vFunctiaAc
           Loop
           drssc.Close()
           If vContactAc.Trim = String.Empty Then
@@ -1319,7 +1319,7 @@ Public Class ParentEn
             Else
               vActivitateCaenAc = vActivitateCaenCodAc & vActivitateCaenDescAc
             End If
-            vActivitatiAc = vActivitatiAc & vCodCaenAc & " " & vActivitateCaenAc
+            vActivitatiAc = vActivitatiAc & vbTab & vCodCaenAc & " " & vActivitateCaenAc
           Loop
           drsssc.Close()
           If vActivitatiAc.Trim = String.Empty Then

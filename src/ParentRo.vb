@@ -1219,12 +1219,10 @@ Public Class ParentRo
                             vAdresaTAc = vAdresaTAc & vbTab & _
                             drsc(2).ToString.Trim & " " & vNr & " " & vBl & " " & vSc & " " & vEt & " " & vAp
                             vCodpAc = vCodpAc & vbTab & drsc(8).ToString.Trim
-                            ' Fields 10 and 11 are joined with no separator; the fax below does
-                            ' the same with fields 12 and 13.
-                            vPTAAc = vPTAAc & vbTab & drsc(10).ToString.Trim + drsc(11).ToString.Trim
-                            vPFAAc = vPFAAc & vbTab & drsc(12).ToString.Trim + drsc(13).ToString.Trim
-                            vEmailAAc = vEmailAAc & vbTab & drsc(14).ToString.Trim
-                            vWebAAc = vWebAAc & vbTab & drsc(15).ToString.Trim
+                            vPTAAc = vPTAAc & vbTab & drsc(9).ToString.Trim
+                            vPFAAc = vPFAAc & vbTab & drsc(10).ToString.Trim
+                            vEmailAAc = vEmailAAc & vbTab & drsc(11).ToString.Trim
+                            vWebAAc = vWebAAc & vbTab & drsc(12).ToString.Trim
                         End While
                         drsc.Close()
                         If vJudetAc.Trim = String.Empty Then
@@ -1311,7 +1309,7 @@ Public Class ParentRo
                             Else
                                 vEmailCAc = vEmailCAc
                             End If
-                            vContactAc = vContactAc & drssc(0).ToString.Trim & vFunctiaAc
+                            vContactAc = vContactAc & vbTab & drssc(0).ToString.Trim & vFunctiaAc
                         End While
                         drssc.Close()
                         If vContactAc.Trim = String.Empty Then
@@ -1357,7 +1355,7 @@ Public Class ParentRo
                             Else
                                 vActivitateCaenAc = vActivitateCaenCodAc & vActivitateCaenDescAc
                             End If
-                            vActivitatiAc = vActivitatiAc & vCodCaenAc & " " & vActivitateCaenAc
+                            vActivitatiAc = vActivitatiAc & vbTab & vCodCaenAc & " " & vActivitateCaenAc
                         End While
                         drsssc.Close()
                         If vActivitatiAc.Trim = String.Empty Then

@@ -3,6 +3,7 @@
 ' the members that the program calls, and does itself what Jet does and SQLite does not: saved
 ' queries run by name, "\" in paths, "+" joining text, and the delimited text-file source.
 Imports System.Collections.Generic
+Imports System.Linq
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -87,6 +88,11 @@ Namespace Global.System.Data.OleDb
                 If sql Is Nothing Then Throw New InvalidOperationException("The database has no saved query " & text & ".")
             Else
                 sql = JoinText(text)
+                Dim source = Regex.Match(sql, "\[Text;[^\]]*Database=([^;\]]*)\]\.\[([^\]]+)\]", RegexOptions.IgnoreCase)
+                If source.Success Then
+                    LoadText(IO.Path.Combine(source.Groups(1).Value.Replace("\", "/"), source.Groups(2).Value))
+                    sql = sql.Replace(source.Value, "temp.textsource")
+                End If
             End If
             command = New SqliteCommand(sql, connection.Sqlite)
             For Each prm In Parameters.Items
@@ -106,6 +112,43 @@ Namespace Global.System.Data.OleDb
                 If i < parts.Length - 1 Then parts(i) = Regex.Replace(parts(i), "\+(\s*)$", "||$1")
             Next
             Return String.Concat(parts)
+        End Function
+
+        ''' <summary>
+        ''' Jet's delimited text source: the file becomes the temporary table textsource of the
+        ''' connection, its first line giving the column names.
+        ''' </summary>
+        Private Sub LoadText(ByVal file As String)
+            Dim lines = IO.File.ReadAllLines(file)
+            Dim columns = Fields(lines(0)).ConvertAll(Function(name) "[" & name.ToString & "] TEXT")
+            Using create As New SqliteCommand("DROP TABLE IF EXISTS temp.textsource; CREATE TEMP TABLE textsource (" & String.Join(", ", columns) & ")", connection.Sqlite)
+                create.ExecuteNonQuery()
+            End Using
+            For Each line In lines.Skip(1)
+                Dim values = Fields(line)
+                Using insert As New SqliteCommand("INSERT INTO temp.textsource VALUES (" & String.Join(", ", Enumerable.Range(0, values.Count).Select(Function(i) "@p" & i)) & ")", connection.Sqlite)
+                    For i = 0 To values.Count - 1
+                        insert.Parameters.AddWithValue("@p" & i, values(i))
+                    Next
+                    insert.ExecuteNonQuery()
+                End Using
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' The fields of one delimited line: quoted ("" inside quotes is a quote) or plain, with
+        ''' spaces between them; an empty field is NULL.
+        ''' </summary>
+        Private Shared Function Fields(ByVal line As String) As List(Of Object)
+            Dim values As New List(Of Object)
+            Dim position = 0
+            Do
+                Dim field = Regex.Match(line.Substring(position), "^\s*(?:""((?:[^""]|"""")*)""|([^,]*))\s*(,|$)")
+                Dim value = If(field.Groups(1).Success, field.Groups(1).Value.Replace("""""", """"), field.Groups(2).Value.Trim)
+                values.Add(If(value = "", DBNull.Value, CObj(value)))
+                If field.Groups(3).Value = "" Then Return values
+                position += field.Length
+            Loop
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
