@@ -19,15 +19,7 @@ Public Class AccessExportTests
     Public Sub EachExportToAnAccessFileAddsATableOfTheTickedFirms()
         Dim file = Path.Combine(Ui.Folder, "export.mdb")
         For Each english In {False, True}
-            Dim messages = Ui.Run(Sub()
-                                      Dim window As Form = If(english, CType(En, Form), Ro)
-                                      Ro.ToolStripButton16.PerformClick()
-                                      En.ToolStripButton16.PerformClick()
-                                      Ui.Tick(If(english, En.dg, Ro.dg), "Alfa Construct", "Gama Agro")
-                                      Ui.SetField(window, "cale", file)
-                                      Ui.SetField(window, "nt", "ProBusiness2013" & english)
-                                      Ui.CallPrivate(window, "umpleraportmdb")
-                                  End Sub)
+            Dim messages = Ui.Export(english, "umpleraportmdb", {"Alfa Construct", "Gama Agro"}, "cale", file, "nt", "ProBusiness2013" & english)
             Assert.Equal({If(english, "Successful export ", "Export reusit ")}, messages)
         Next
         Assert.Equal({"ProBusiness2013False", "ProBusiness2013True"}, Rows(file, "select name from sqlite_master order by name").Select(Function(r) CStr(r("name"))))

@@ -49,14 +49,7 @@ Public Class DatabaseTests
         For Each english In {False, True}
             For Each kind In {"txt", "xls", "html"}
                 Dim file = Path.Combine(Ui.Folder, english & "." & kind)
-                Dim messages = Ui.Run(Sub()
-                                          Dim window As Form = If(english, CType(En, Form), Ro)
-                                          Ro.ToolStripButton16.PerformClick()
-                                          En.ToolStripButton16.PerformClick()
-                                          Ui.Tick(If(english, En.dg, Ro.dg), "Alfa Construct", "Delta Soft")
-                                          Ui.SetField(window, "vexp", file)
-                                          Ui.CallPrivate(window, If(kind = "txt", "umpleraporttxt", If(kind = "xls", "umpleraportxls", "umpleraport")))
-                                      End Sub)
+                Dim messages = Ui.Export(english, If(kind = "txt", "umpleraporttxt", If(kind = "xls", "umpleraportxls", "umpleraport")), {"Alfa Construct", "Delta Soft"}, "vexp", file)
                 Assert.Equal({If(english, "Successful export ", "Export reusit")}, messages)
                 Dim text = IO.File.ReadAllText(file)
                 Assert.Contains("Alfa Construct", text)

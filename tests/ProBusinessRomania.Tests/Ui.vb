@@ -122,6 +122,23 @@ Public Module Ui
     End Sub
 
     ''' <summary>
+    ''' Ticks the firms in the whole list of one window, sets the fields that ToolStripButton8 sets
+    ''' (name, value, ...) and runs the export method; returns the messages it shows.
+    ''' </summary>
+    Public Function Export(ByVal english As Boolean, ByVal method As String, ByVal firms() As String, ParamArray fields() As String) As List(Of String)
+        Return Run(Sub()
+                       Dim window As Form = If(english, CType(En, Form), Ro)
+                       Dim grid = If(english, En.dg, Ro.dg)
+                       CallPrivate(window, "ToolStripButton16_Click", window, EventArgs.Empty)
+                       Tick(grid, firms)
+                       For i = 0 To fields.Length - 1 Step 2
+                           SetField(window, fields(i), fields(i + 1))
+                       Next
+                       CallPrivate(window, method)
+                   End Sub)
+    End Function
+
+    ''' <summary>
     ''' The sheet of the current firm, as UmpleLista last wrote it.
     ''' </summary>
     Public Function Sheet() As String
