@@ -101,4 +101,22 @@ Public Class SearchTests
         Assert.Equal({"", "Cluj", ""}, restored)
         Assert.Equal({"Alegeti cel putin un Judet sau apasati butonul 'Renunta' "}, messages)
     End Sub
+
+    <Fact>
+    Public Sub TheEnglishSearchNarrowsTheListByCounty()
+        Dim found As String() = Nothing
+        Ui.Run(Sub()
+                   p.fcEn = New CautareEn
+                   p.fcEn.Show()
+                   p.fcEn.ListBox1.SelectedIndex = 0
+                   p.fcEn.Button3.PerformClick()
+                   p.fcEn.Button1.PerformClick()
+                   found = Names(En.dg)
+                   En.ToolStripButton16.PerformClick()
+               End Sub, Sub(f)
+                            Check(DirectCast(f, JudetEn).cbl1, "Cluj")
+                            DirectCast(f, JudetEn).Button1.PerformClick()
+                        End Sub)
+        Assert.Equal({"Beta Trans", "Delta Soft"}, found)
+    End Sub
 End Class
