@@ -39,16 +39,24 @@ Public Class Cautare
     ''' Lists the firms that meet every condition of ListBox3 in the main window.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        s = "select distinct profir.bifa, profir.id, profir.nume, profir.cs, profir.ca, profir.nrang, profir.prb from profir inner join proreg on proreg.idf = profir.id"
-        If ListBox3.Items.Count > 0 Then s = s & " where "
-        For Each conditie As String In ListBox3.Items
-            s = s & conditie
-        Next
-        s = s & " order by profir.nume"
+        s = Interogare(ListBox3.Items)
         ParentRo.flc = True
         ParentRo.UmpleDgR()
         Me.Close()
     End Sub
+
+    ''' <summary>
+    ''' The columns of IncarcaFirme, of the firms that meet every condition (the lines of a
+    ''' ListBox3), by name.
+    ''' </summary>
+    Friend Shared Function Interogare(ByVal conditii As ListBox.ObjectCollection) As String
+        Dim sql = "select distinct profir.bifa, profir.id, profir.nume, profir.cs, profir.ca, profir.nrang, profir.prb from profir inner join proreg on proreg.idf = profir.id"
+        If conditii.Count > 0 Then sql = sql & " where "
+        For Each conditie As String In conditii
+            sql = sql & conditie
+        Next
+        Return sql & " order by profir.nume"
+    End Function
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ListBox2.Items.Clear()

@@ -18,12 +18,7 @@ Public Class CautareEn
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        s = "select distinct profir.bifa, profir.id, profir.nume, profir.cs, profir.ca, profir.nrang, profir.prb from profir inner join proreg on proreg.idf = profir.id"
-        If ListBox3.Items.Count > 0 Then s = s & " where "
-        For Each conditie As String In ListBox3.Items
-            s = s & conditie
-        Next
-        s = s & " order by profir.nume"
+        s = Cautare.Interogare(ListBox3.Items)
         ParentEn.flc = True
         ParentEn.UmpleDgR()
         Me.Close()
