@@ -703,16 +703,21 @@ Public Class ParentEn
   Public Sub umpleraporttxt()
     Dim i As Integer = 0
     Dim uval As Integer = 0
+    ' The worker thread changes the window's controls through Invoke, on the window's thread.
+    Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
     exp.Text = "Exported"
     din.Text = "of"
     ii.Text = 0
     it.Text = 0
+    End Sub))
     Try
+      Invoke(New MethodInvoker(Sub()
       Me.dg.EndEdit()
       dg.Enabled = False
       arata()
       Me.Cursor = Cursors.WaitCursor
+      End Sub))
       Dim j As Integer
       sFile = vexp
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
@@ -725,13 +730,15 @@ Public Class ParentEn
           uval += 1
         End If
       Next
+      Invoke(New MethodInvoker(Sub()
       Me.ToolStripProgressBar1.Minimum = 0
       Me.ToolStripProgressBar1.Maximum = uval
       it.Text = uval
+      End Sub))
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
           i += 1
-          Me.ToolStripProgressBar1.Value = i
+          Invoke(New MethodInvoker(Sub() Me.ToolStripProgressBar1.Value = i))
           com = New OleDb.OleDbCommand("SpFirme", p.con)
           com.CommandType = CommandType.StoredProcedure
           com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "profir.id"))
@@ -811,14 +818,17 @@ Public Class ParentEn
           sw.WriteLine(String.Empty)
           ' ii is updated after each company so the stop handler and the Finally block see how far
           ' the run got.
-          ii.Text = i
+          Invoke(New MethodInvoker(Sub() ii.Text = i))
         End If 'grd cbox
       Next j
       sw.Close()
     Catch
+      Invoke(New MethodInvoker(Sub()
       Me.Cursor = Cursors.Default
       dg.Enabled = True
+      End Sub))
     Finally
+      Invoke(New MethodInvoker(Sub()
       ' The labels hold the progress counts. A run that stops before the last checked row leaves
       ' ii below it and ends in the "Stopped export" message.
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
@@ -835,6 +845,7 @@ Public Class ParentEn
       Else
         MessageBox.Show("Stopped export ", ii.Text + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
       End If
+      End Sub))
     End Try
   End Sub
 
@@ -847,18 +858,23 @@ Public Class ParentEn
 
   Dim i As Integer = 0
     Dim uval As Integer = 0
+    ' The worker thread changes the window's controls through Invoke, on the window's thread.
+    Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
     exp.Text = "Exported"
     din.Text = "of"
     ii.Text = 0
     it.Text = 0
+    End Sub))
     Try
+      Invoke(New MethodInvoker(Sub()
       Me.dg.EndEdit()
       dg.Enabled = False
       arata()
       ' tempTable is a class field so the stop button can close it. File.CreateText writes UTF-8.
       tempTable = File.CreateText(FileIO.SpecialDirectories.Temp & "\ProBusiness.txt")
       Me.Cursor = Cursors.WaitCursor
+      End Sub))
     Dim j As Integer
     For j = 0 To dg.Rows.Count - 1
       If dg.Item(0, j).Value = True Then
@@ -866,9 +882,11 @@ Public Class ParentEn
       End If
     Next
 
+    Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Minimum = 0
     Me.ToolStripProgressBar1.Maximum = uval
     it.Text = uval
+    End Sub))
 
 
     Dim tbl As ADOX.Table
@@ -1039,7 +1057,7 @@ Public Class ParentEn
     For j = 0 To dg.Rows.Count - 1
       If dg.Item(0, j).Value = True Then
         i += 1
-        Me.ToolStripProgressBar1.Value = i
+        Invoke(New MethodInvoker(Sub() Me.ToolStripProgressBar1.Value = i))
         If vckbii = True Then
           com = New OleDb.OleDbCommand("SpFirme", p.con)
           com.CommandType = CommandType.StoredProcedure
@@ -1345,7 +1363,7 @@ Public Class ParentEn
         End If
 
         tempTable.WriteLine(srows)
-        ii.Text = i
+        Invoke(New MethodInvoker(Sub() ii.Text = i))
         Application.DoEvents()
       End If 'grd cbox
     Next j
@@ -1363,9 +1381,12 @@ Public Class ParentEn
       cm.ExecuteNonQuery()
       cn.Close()
   Catch ex As Exception
+    Invoke(New MethodInvoker(Sub()
     Me.Cursor = Cursors.Default
     dg.Enabled = True
+    End Sub))
     Finally
+      Invoke(New MethodInvoker(Sub()
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
         If i = 0 Then
           MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1381,6 +1402,7 @@ Public Class ParentEn
       End If
       ' The staging file is deleted however the run ends.
       File.Delete(FileIO.SpecialDirectories.Temp + "\ProBusiness.txt")
+      End Sub))
   End Try
   End Sub
 
@@ -1391,25 +1413,32 @@ Public Class ParentEn
   Public Sub umpleraportxls()
     Dim i As Integer = 0
     Dim uval As Integer = 0
+    ' The worker thread changes the window's controls through Invoke, on the window's thread.
+    Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
     exp.Text = "Exported"
     din.Text = "of"
     ii.Text = 0
     it.Text = 0
+    End Sub))
     Try
+      Invoke(New MethodInvoker(Sub()
       Me.dg.EndEdit()
       dg.Enabled = False
       arata()
       Me.Cursor = Cursors.WaitCursor
+      End Sub))
       Dim j As Integer
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
           uval += 1
         End If
       Next
+      Invoke(New MethodInvoker(Sub()
       Me.ToolStripProgressBar1.Minimum = 0
       Me.ToolStripProgressBar1.Maximum = uval
       it.Text = uval
+      End Sub))
       sFile = vexp
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
       Dim s As New BufferedStream(fs)
@@ -1439,7 +1468,7 @@ Public Class ParentEn
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
           i += 1
-          Me.ToolStripProgressBar1.Value = i
+          Invoke(New MethodInvoker(Sub() Me.ToolStripProgressBar1.Value = i))
           com = New OleDb.OleDbCommand("SpFirme", p.con)
           com.CommandType = CommandType.StoredProcedure
           com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "profir.id"))
@@ -1513,7 +1542,7 @@ Public Class ParentEn
         End If
 
         sw.WriteLine("</tr>")
-        ii.Text = i
+        Invoke(New MethodInvoker(Sub() ii.Text = i))
         End If 'grd cbox
       Next j
       sw.WriteLine("</table>")
@@ -1521,9 +1550,12 @@ Public Class ParentEn
       sw.WriteLine("</html>")
       sw.Close()
     Catch
+      Invoke(New MethodInvoker(Sub()
       Me.Cursor = Cursors.Default
       dg.Enabled = True
+      End Sub))
     Finally
+      Invoke(New MethodInvoker(Sub()
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
         If i = 0 Then
           MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1539,6 +1571,7 @@ Public Class ParentEn
         ii.Text = i
         MessageBox.Show("Stopped export ", ii.Text + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
       End If
+      End Sub))
     End Try
   End Sub
   ''' <summary>
@@ -1548,25 +1581,32 @@ Public Class ParentEn
   Public Sub umpleraport()
     Dim i As Integer = 0
     Dim uval As Integer = 0
+    ' The worker thread changes the window's controls through Invoke, on the window's thread.
+    Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
     exp.Text = "Exported"
     din.Text = "of"
     ii.Text = 0
     it.Text = 0
+    End Sub))
     Try
+      Invoke(New MethodInvoker(Sub()
       Me.dg.EndEdit()
       dg.Enabled = False
       arata()
       Me.Cursor = Cursors.WaitCursor
+      End Sub))
       Dim j As Integer
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
           uval += 1
         End If
       Next
+      Invoke(New MethodInvoker(Sub()
       Me.ToolStripProgressBar1.Minimum = 0
       Me.ToolStripProgressBar1.Maximum = uval
       it.Text = uval
+      End Sub))
       sFile = vexp
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
       Dim s As New BufferedStream(fs)
@@ -1614,7 +1654,7 @@ Public Class ParentEn
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value Then
           i += 1
-          Me.ToolStripProgressBar1.Value = i
+          Invoke(New MethodInvoker(Sub() Me.ToolStripProgressBar1.Value = i))
           com = New OleDb.OleDbCommand("SpFirme", p.con)
           com.CommandType = CommandType.StoredProcedure
           com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "profir.id"))
@@ -1744,16 +1784,19 @@ Public Class ParentEn
           sw.WriteLine("<br />")
           drsssc.Close()
         End If
-        ii.Text = i
+        Invoke(New MethodInvoker(Sub() ii.Text = i))
         End If 'grd cbox
       Next j
       sw.WriteLine("</body>")
       sw.WriteLine("</html>")
       sw.Close()
     Catch
+      Invoke(New MethodInvoker(Sub()
       Me.Cursor = Cursors.Default
       dg.Enabled = True
+      End Sub))
     Finally
+      Invoke(New MethodInvoker(Sub()
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
         If i = 0 Then
           MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1767,12 +1810,12 @@ Public Class ParentEn
       Else
         MessageBox.Show("Stopped export ", ii.Text + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
       End If
+      End Sub))
     End Try
   End Sub
   Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
-    ' The export methods run on MyThreadExport and update dg, the status labels and the progress
-    ' bar directly. This turns off the check that otherwise throws InvalidOperationException for
-    ' such calls.
+    ' The export methods run on MyThreadExport, which reads dg itself and changes dg, the status
+    ' labels and the progress bar through Invoke, on this window's thread.
     Control.CheckForIllegalCrossThreadCalls = False
     Dim vval As Integer = 0
     dg.EndEdit()

@@ -746,20 +746,25 @@ Public Class ParentRo
     Sub umpleraporttxt()
         Dim i As Integer = 0
         Dim contor As Integer = 0
+        ' The worker thread changes the window's controls through Invoke, on the window's thread.
+        Invoke(New MethodInvoker(Sub()
         ToolStripProgressBar1.Value = 0
         exp.Text = "Exportate"
         din.Text = "din"
         ii.Text = 0
         it.Text = 0
+        End Sub))
         Try
             ' EndEdit commits a tick that is still being edited in the check column; without it
             ' the last box clicked would not be counted.
+            Invoke(New MethodInvoker(Sub()
             dg.EndEdit()
             ' The grid stays disabled while the worker runs, so the ticks and row order it reads
             ' cannot change under it.
             dg.Enabled = False
             arata()
             Cursor = Cursors.WaitCursor
+            End Sub))
             sFile = vexp
             Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
             Dim bs As New BufferedStream(fs)
@@ -772,14 +777,16 @@ Public Class ParentRo
                     contor = contor + 1
                 End If
             Next
+            Invoke(New MethodInvoker(Sub()
             ToolStripProgressBar1.Minimum = 0
             ToolStripProgressBar1.Maximum = contor
             it.Text = contor
+            End Sub))
 
             For j = 0 To dg.Rows.Count - 1
                 If dg.Item(0, j).Value = True Then
                     i = i + 1
-                    ToolStripProgressBar1.Value = i
+                    Invoke(New MethodInvoker(Sub() ToolStripProgressBar1.Value = i))
 
                     com = New OleDbCommand("SpFirme", p.con)
                     com.CommandType = CommandType.StoredProcedure
@@ -872,14 +879,17 @@ Public Class ParentRo
                     End If
                     sw.WriteLine(String.Empty)
                     sw.WriteLine(String.Empty)
-                    ii.Text = i
+                    Invoke(New MethodInvoker(Sub() ii.Text = i))
                 End If
             Next
             sw.Close()
         Catch ex As Exception
+            Invoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            End Sub))
         Finally
+            Invoke(New MethodInvoker(Sub()
             ' ii holds the number of firms written and it holds the number ticked. Equal values
             ' mean the loop ran to the end, or nothing was ticked when i = 0. A lower ii means the
             ' run was stopped or an exception ended it part way, and the "Export oprit" branch
@@ -900,6 +910,7 @@ Public Class ParentRo
                 re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             dg.Enabled = True
+            End Sub))
         End Try
 
     End Sub
@@ -913,17 +924,22 @@ Public Class ParentRo
         Dim i As Integer = 0
         Dim contor As Integer = 0
 
+        ' The worker thread changes the window's controls through Invoke, on the window's thread.
+        Invoke(New MethodInvoker(Sub()
         ToolStripProgressBar1.Value = 0
         exp.Text = "Exportate"
         din.Text = "din"
         ii.Text = 0
         it.Text = 0
+        End Sub))
         Try
+            Invoke(New MethodInvoker(Sub()
             dg.EndEdit()
             dg.Enabled = False
             arata()
             tempTable = System.IO.File.CreateText(FileIO.SpecialDirectories.Temp & "\ProBusiness.txt")
             Cursor = Cursors.WaitCursor
+            End Sub))
 
             Dim j As Integer
             For j = 0 To dg.Rows.Count - 1
@@ -931,9 +947,11 @@ Public Class ParentRo
                     contor = contor + 1
                 End If
             Next
+            Invoke(New MethodInvoker(Sub()
             ToolStripProgressBar1.Minimum = 0
             ToolStripProgressBar1.Maximum = contor
             it.Text = contor
+            End Sub))
 
             Dim CatalogA As New ADOX.Catalog()
             Dim TableA As New ADOX.Table()
@@ -1065,7 +1083,7 @@ Public Class ParentRo
             For j = 0 To dg.Rows.Count - 1
                 If dg.Item(0, j).Value = True Then
                     i = i + 1
-                    ToolStripProgressBar1.Value = i
+                    Invoke(New MethodInvoker(Sub() ToolStripProgressBar1.Value = i))
                     If vckbii = True Then
                         com = New OleDbCommand("SpFirme", p.con)
                         com.CommandType = CommandType.StoredProcedure
@@ -1379,7 +1397,7 @@ Public Class ParentRo
                     End If
                     ' One line per ticked firm, written in grid row order.
                     tempTable.WriteLine(srows)
-                    ii.Text = i
+                    Invoke(New MethodInvoker(Sub() ii.Text = i))
                 End If
 
             Next
@@ -1397,9 +1415,12 @@ Public Class ParentRo
             Ct.ExecuteNonQuery()
             Cn.Close()
         Catch ex As Exception
+            Invoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            End Sub))
         Finally
+            Invoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
                     Dim re As DialogResult
@@ -1420,6 +1441,7 @@ Public Class ParentRo
             End If
             ' The temp text file is removed whether the run finished, was stopped or failed.
             System.IO.File.Delete(FileIO.SpecialDirectories.Temp & "\ProBusiness.txt")
+            End Sub))
         End Try
     End Sub
 
@@ -1429,25 +1451,32 @@ Public Class ParentRo
     Sub umpleraportxls()
         Dim i As Integer = 0
         Dim contor As Integer = 0
+        ' The worker thread changes the window's controls through Invoke, on the window's thread.
+        Invoke(New MethodInvoker(Sub()
         ToolStripProgressBar1.Value = 0
         exp.Text = "Exportate"
         din.Text = "din"
         ii.Text = 0
         it.Text = 0
+        End Sub))
         Try
+            Invoke(New MethodInvoker(Sub()
             dg.EndEdit()
             dg.Enabled = False
             arata()
             Cursor = Cursors.WaitCursor
+            End Sub))
             Dim j As Integer
             For j = 0 To dg.Rows.Count - 1
                 If dg.Item(0, j).Value = True Then
                     contor = contor + 1
                 End If
             Next
+            Invoke(New MethodInvoker(Sub()
             ToolStripProgressBar1.Minimum = 0
             ToolStripProgressBar1.Maximum = contor
             it.Text = contor
+            End Sub))
             sFile = vexp
             Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
             Dim bs As New BufferedStream(fs)
@@ -1477,7 +1506,7 @@ Public Class ParentRo
             For j = 0 To dg.Rows.Count - 1
                 If dg.Item(0, j).Value = True Then
                     i = i + 1
-                    ToolStripProgressBar1.Value = i
+                    Invoke(New MethodInvoker(Sub() ToolStripProgressBar1.Value = i))
 
                     com = New OleDbCommand("SpFirme", p.con)
                     com.CommandType = CommandType.StoredProcedure
@@ -1565,7 +1594,7 @@ Public Class ParentRo
                         drsssc.Close()
                     End If
                     sw.WriteLine("</tr>")
-                    ii.Text = i
+                    Invoke(New MethodInvoker(Sub() ii.Text = i))
                 End If
             Next
             sw.WriteLine("</table>")
@@ -1573,9 +1602,12 @@ Public Class ParentRo
             sw.WriteLine("</html>")
             sw.Close()
         Catch ex As Exception
+            Invoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            End Sub))
         Finally
+            Invoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
                     Dim re As DialogResult
@@ -1593,6 +1625,7 @@ Public Class ParentRo
                 Dim re As DialogResult
                 re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+            End Sub))
         End Try
     End Sub
 
@@ -1603,25 +1636,32 @@ Public Class ParentRo
     Sub umpleraport()
         Dim i As Integer = 0
         Dim contor As Integer = 0
+        ' The worker thread changes the window's controls through Invoke, on the window's thread.
+        Invoke(New MethodInvoker(Sub()
         ToolStripProgressBar1.Value = 0
         exp.Text = "Exportate"
         din.Text = "din"
         ii.Text = 0
         it.Text = 0
+        End Sub))
         Try
+            Invoke(New MethodInvoker(Sub()
             dg.EndEdit()
             dg.Enabled = False
             arata()
             Cursor = Cursors.WaitCursor
+            End Sub))
             Dim j As Integer
             For j = 0 To dg.Rows.Count - 1
                 If dg.Item(0, j).Value = True Then
                     contor = contor + 1
                 End If
             Next
+            Invoke(New MethodInvoker(Sub()
             ToolStripProgressBar1.Minimum = 0
             ToolStripProgressBar1.Maximum = contor
             it.Text = contor
+            End Sub))
             sFile = vexp
             Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
             Dim bs As New BufferedStream(fs)
@@ -1671,7 +1711,7 @@ Public Class ParentRo
             For j = 0 To dg.Rows.Count - 1
                 If dg.Item(0, j).Value Then
                     i = i + 1
-                    ToolStripProgressBar1.Value = i
+                    Invoke(New MethodInvoker(Sub() ToolStripProgressBar1.Value = i))
 
                     com = New OleDbCommand("SpFirme", p.con)
                     com.CommandType = CommandType.StoredProcedure
@@ -1812,16 +1852,19 @@ Public Class ParentRo
                         sw.WriteLine("<br />")
                         drsssc.Close()
                     End If
-                    ii.Text = i
+                    Invoke(New MethodInvoker(Sub() ii.Text = i))
                 End If
             Next
             sw.WriteLine("</body>")
             sw.WriteLine("</html>")
             sw.Close()
         Catch ex As Exception
+            Invoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            End Sub))
         Finally
+            Invoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
                     Dim re As DialogResult
@@ -1838,6 +1881,7 @@ Public Class ParentRo
                 Dim re As DialogResult
                 re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
+            End Sub))
         End Try
     End Sub
 #End Region

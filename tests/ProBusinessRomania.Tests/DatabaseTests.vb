@@ -68,4 +68,30 @@ Public Class DatabaseTests
                               End Sub, Sub(f) Throw New Exception("a dialog opened: " & f.Text))
         Assert.Equal({"Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma "}, messages)
     End Sub
+
+    <Fact>
+    Public Sub StopExportEndsTheExportThreadAndKeepsWhatWasWritten()
+        Dim file = Path.Combine(Ui.Folder, "stopped.txt")
+        Dim messages = Ui.Run(Sub()
+                                  Ro.ToolStripButton16.PerformClick()
+                                  Ui.Tick(Ro.dg, Ui.Names(Ro.dg))
+                                  ' The worker waits for this thread while it shows a count, so Stop Export pressed
+                                  ' as the count reaches 1 comes after the first firm and before the second.
+                                  Dim stopAtOne As EventHandler = Sub()
+                                                                      If Ro.ii.Text = "1" Then Ro.stope.PerformButtonClick()
+                                                                  End Sub
+                                  AddHandler Ro.ii.TextChanged, stopAtOne
+                                  Ro.ToolStripButton8.PerformClick()
+                                  Dim worker As Threading.Thread = Ro.GetType.GetField("MyThreadExport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Ro)
+                                  Dim timeout = Now.AddSeconds(30)
+                                  Do While worker.IsAlive AndAlso Now < timeout
+                                      Application.DoEvents()
+                                  Loop
+                                  RemoveHandler Ro.ii.TextChanged, stopAtOne
+                              End Sub, Sub(dialog) Ui.SaveAs(dialog, file))
+        Assert.Equal({"Export oprit"}, messages)
+        Dim text = IO.File.ReadAllText(file)
+        Assert.Contains("Alfa Construct", text)
+        Assert.DoesNotContain("Beta Trans", text)
+    End Sub
 End Class

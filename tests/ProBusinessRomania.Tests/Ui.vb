@@ -160,4 +160,17 @@ Public Module Ui
             grid.Item(0, j).Value = names.Contains(CStr(grid.Item(2, j).Value))
         Next
     End Sub
+
+    ''' <summary>
+    ''' Answers a save dialog with the file name, as a user types it and presses Save.
+    ''' </summary>
+    Public Sub SaveAs(ByVal dialog As Form, ByVal file As String)
+        Dim all = Descendants(dialog)
+        all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+    End Sub
+
+    Private Function Descendants(ByVal parent As Control) As List(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c))).ToList()
+    End Function
 End Module
