@@ -27,6 +27,26 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub PrintPrintsTheSheetOfTheChosenFirmAfterYesOnly()
+        Dim printed = Path.Combine(FileIO.SpecialDirectories.Temp, "print.htm")
+        For Each english In {False, True}
+            For Each answer In {"No", "Yes"}
+                IO.File.Delete(printed)
+                Dim messages = Ui.Run(Sub()
+                                          Dim grid = If(english, En.dg, Ro.dg)
+                                          Call If(english, En.ToolStripButton16, Ro.ToolStripButton16).PerformClick()
+                                          grid.CurrentCell = grid.Item(2, 2)
+                                          Call If(english, En.ToolStripButton17, Ro.ToolStripButton17).PerformClick()
+                                      End Sub, answer:=answer)
+                Assert.Equal({If(english, "Confirm printing", "Confirmati listarea")}, messages)
+                Assert.Equal(answer = "Yes", IO.File.Exists(printed))
+            Next
+            Assert.Contains("Delta Soft", IO.File.ReadAllText(printed))
+            Assert.Equal(Ui.Sheet(), IO.File.ReadAllText(printed))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub TheNavigatorAndATypedLetterMoveToAnotherFirm()
         Ui.Run(Sub()
                    Ro.ToolStripButton16.PerformClick()

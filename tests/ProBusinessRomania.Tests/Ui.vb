@@ -63,9 +63,10 @@ Public Module Ui
 
     ''' <summary>
     ''' Runs act on the windows' thread. Each message box that opens meanwhile is closed and its
-    ''' text returned; each other modal form is handed to onDialog.
+    ''' text returned, or answered with the button named answer; each other modal form is handed to
+    ''' onDialog.
     ''' </summary>
-    Public Function Run(ByVal act As Action, Optional ByVal onDialog As Action(Of Form) = Nothing) As List(Of String)
+    Public Function Run(ByVal act As Action, Optional ByVal onDialog As Action(Of Form) = Nothing, Optional ByVal answer As String = Nothing) As List(Of String)
         SyncLock Folder
             If marshal Is Nothing Then Start()
         End SyncLock
@@ -84,7 +85,8 @@ Public Module Ui
                                                                                               Try
                                                                                                   If dialog.GetType.Name = "MessageBoxForm" Then
                                                                                                       messages.Add(dialog.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog))
-                                                                                                      dialog.Close()
+                                                                                                      Dim button = Descendants(dialog).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
+                                                                                                      If button Is Nothing Then dialog.Close() Else button.PerformClick()
                                                                                                   ElseIf onDialog IsNot Nothing Then
                                                                                                       onDialog(dialog)
                                                                                                   Else
