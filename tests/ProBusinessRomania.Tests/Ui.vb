@@ -27,6 +27,9 @@ Public Module Ui
 
     Private Sub Start()
         Directory.CreateDirectory(Folder)
+        ' Mono's file dialog opens in the desktop folder when the program's salvari folder is missing (the
+        ' test host's) and the folder it last used is gone, and its Save button refuses any name if that is missing too.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Dim database = Path.Combine(Folder, "ProBusiness.mdb")
         Using con As New SqliteConnection("Data Source=" & database)
             con.Open()
