@@ -79,6 +79,9 @@ Public Class Foju
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
+            ' A tick changed on the item already selected, as with the space key, raises no
+            ' SelectedIndexChanged, so the choice is rebuilt from the ticks here.
+            cbl1_SelectedIndexChanged(cbl1, EventArgs.Empty)
             If cbli <= 0 Then
                 MessageBox.Show("Alegeti cel putin o Forma Juridica sau apasati butonul 'Renunta' ")
                 Exit Sub
@@ -118,14 +121,14 @@ Public Class Foju
             Pro_Business_Romania.p.fc.Focus()
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
 
     ''' <summary>
-    ''' Rebuilt from scratch on every selection change, so the count and both strings follow the
-    ''' checked state.
+    ''' Rebuilt from scratch on every selection change and on Ok, so the count and both strings
+    ''' follow the checked state.
     ''' </summary>
     Private Sub cbl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbl1.SelectedIndexChanged
         si = ""

@@ -98,8 +98,8 @@ Public Class Judet
     End Sub
 
     ''' <summary>
-    ''' Rebuilt from all items each time, so the count and both lists always follow the current
-    ''' ticks.
+    ''' Rebuilt from all items on every selection change and on Ok, so the count and both lists
+    ''' follow the current ticks.
     ''' </summary>
     Private Sub cbl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbl1.SelectedIndexChanged
         sicod = ""
@@ -116,6 +116,9 @@ Public Class Judet
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
+            ' A tick changed on the item already selected, as with the space key, raises no
+            ' SelectedIndexChanged, so the choice is rebuilt from the ticks here.
+            cbl1_SelectedIndexChanged(cbl1, EventArgs.Empty)
             ' With at least one tick, si and sicod end with a comma, which the Substring calls
             ' drop: "X,Y," becomes "X,Y".
             If cbli <= 0 Then
@@ -155,7 +158,7 @@ Public Class Judet
             Pro_Business_Romania.p.fc.Focus()
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

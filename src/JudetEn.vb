@@ -98,7 +98,8 @@ Public Class JudetEn
 #End Region
 #Region "cbl1_SelectedIndexChanged"
     ''' <summary>
-    ''' Rebuilds the names, codes and count from every checked item, in list order.
+    ''' Rebuilds the names, codes and count from every checked item, in list order, on every
+    ''' selection change and on Ok.
     ''' </summary>
     Private Sub cbl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbl1.SelectedIndexChanged
         sicod = "" : si = "" : cbli = 0
@@ -114,6 +115,9 @@ Public Class JudetEn
 #Region "Button1_Click"
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
+            ' A tick changed on the item already selected, as with the space key, raises no
+            ' SelectedIndexChanged, so the choice is rebuilt from the ticks here.
+            cbl1_SelectedIndexChanged(cbl1, EventArgs.Empty)
             ' This guard keeps si non-empty, so removing its trailing comma below cannot fail.
             If cbli <= 0 Then
                 MessageBox.Show("Choose at least one Country form or press 'Cancel'")
@@ -152,6 +156,7 @@ Public Class JudetEn
             Pro_Business_Romania.p.fcEn.Focus()
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region

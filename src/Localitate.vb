@@ -35,6 +35,7 @@ Public Class Localitate
             p.fc.Show()
             p.fc.Focus()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class

@@ -72,6 +72,7 @@ Public Class NrACaCsPrb
             Pro_Business_Romania.p.fc.Focus()
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -109,7 +109,7 @@ Partial Class Nrreg
         '
         Me.txtnrrcf3i.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.txtnrrcf3i.FormattingEnabled = True
-        Me.txtnrrcf3i.Items.AddRange(New Object() {"1990", "1991", "1992", "1993", "1994", "1995", "1996", "1997", "1998", "1999", "2000", "2001", "2002", "2003", "2004", "2005", "2006", "2007", "2008", "2010", "2011"})
+        Me.txtnrrcf3i.Items.AddRange(New Object() {"1990", "1991", "1992", "1993", "1994", "1995", "1996", "1997", "1998", "1999", "2000", "2001", "2002", "2003", "2004", "2005", "2006", "2007", "2008", "2009", "2010", "2011"})
         Me.txtnrrcf3i.Location = New System.Drawing.Point(204, 21)
         Me.txtnrrcf3i.Name = "txtnrrcf3i"
         Me.txtnrrcf3i.Size = New System.Drawing.Size(55, 21)

@@ -46,11 +46,18 @@ Public Class Nrreg
             ' An empty serial becomes 0 so its numeric comparison still gets a value.
             If txtnrrcf2i.Text.Trim = "" Then txtnrrcf2i.Text = "0"
             If txtnrrcf3i.Text.Trim = "" Then txtnrrcf3i.Text = "0"
+            ' The serial goes into the query as a number. Pasted text that is not one keeps the
+            ' dialog open with focus on the serial.
+            Dim serial As Decimal
+            If Not Decimal.TryParse(txtnrrcf2i.Text.Trim, Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, serial) Then
+                txtnrrcf2i.Focus()
+                Exit Sub
+            End If
 
             conditie = conditie & "Numar Registru este: " & ComboBox1.SelectedItem & "/" & txtnrrcf1i.Text.Trim & "/" & txtnrrcf2i.Text.Trim & "/" & txtnrrcf3i.Text.Trim
             ' The readable text goes to ListBox2 and the matching query condition to ListBox3.
             ' Both lists must stay the same length, item for item.
-            conditie1 = conditie1 & "profir.tipju = '" & ComboBox1.SelectedItem & " ' and profir.jude = " & txtnrrcf1i.Text.Trim & " and profir.ninm = " & txtnrrcf2i.Text.Trim & " and profir.an = " & txtnrrcf3i.Text.Trim
+            conditie1 = conditie1 & "profir.tipju = '" & ComboBox1.SelectedItem & " ' and profir.jude = " & txtnrrcf1i.Text.Trim & " and profir.ninm = " & serial.ToString(Globalization.CultureInfo.InvariantCulture) & " and profir.an = " & txtnrrcf3i.Text.Trim
 
             ' The first condition is added alone. Later ones are preceded by " SI " and " and " in
             ' both lists, which keeps them aligned.
@@ -85,7 +92,7 @@ Public Class Nrreg
             p.fc.Show()
             p.fc.Focus()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

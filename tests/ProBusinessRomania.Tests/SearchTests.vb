@@ -24,6 +24,15 @@ Public Class SearchTests
         list.SelectedIndex = i
     End Sub
 
+    ''' <summary>
+    ''' Selects the item and then ticks it, as the space key does, so the selection does not change
+    ''' with the tick.
+    ''' </summary>
+    Private Shared Sub Press(ByVal list As CheckedListBox, ByVal text As String)
+        list.SelectedIndex = Enumerable.Range(0, list.Items.Count).First(Function(k) list.Items(k).ToString.StartsWith(text))
+        list.SetItemChecked(list.SelectedIndex, True)
+    End Sub
+
     Private Shared Function Compare(ByVal comparison As Integer, ByVal value As String) As Action(Of Form)
         Return Sub(f)
                    Dim d = DirectCast(f, NrACaCsPrb)
@@ -42,6 +51,11 @@ Public Class SearchTests
         Assert.Equal({"Alfa Construct", "Delta Soft"}, Search(1, Sub(f)
                                                                    Check(DirectCast(f, Foju).cbl1, "SRL")
                                                                    DirectCast(f, Foju).Button1.PerformClick()
+                                                               End Sub))
+        Assert.Equal({"Alfa Construct", "Delta Soft"}, Search(1, Sub(f)
+                                                                   Press(DirectCast(f, Foju).cbl1, "SRL")
+                                                                   DirectCast(f, Foju).Button1.PerformClick()
+                                                                   If f.Visible Then f.Close()
                                                                End Sub))
         Assert.Equal({"Beta Trans"}, Search(2, Sub(f)
                                                    Dim d = DirectCast(f, Nrreg)
@@ -103,20 +117,46 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub TheEnglishSearchNarrowsTheListByCounty()
-        Dim found As String() = Nothing
+    Public Sub TheRegisterNumberTakesTheYear2009AndOnlyANumberAsSerial()
+        Dim conditions As String() = Nothing
         Ui.Run(Sub()
-                   p.fcEn = New CautareEn
-                   p.fcEn.Show()
-                   p.fcEn.ListBox1.SelectedIndex = 0
-                   p.fcEn.Button3.PerformClick()
-                   p.fcEn.Button1.PerformClick()
-                   found = Names(En.dg)
-                   En.ToolStripButton16.PerformClick()
+                   p.fc = New Cautare
+                   p.fc.Show()
+                   p.fc.ListBox1.SelectedIndex = 2
+                   p.fc.Button3.PerformClick()
+                   conditions = p.fc.ListBox3.Items.Cast(Of String).ToArray()
                End Sub, Sub(f)
-                            Check(DirectCast(f, JudetEn).cbl1, "Cluj")
-                            DirectCast(f, JudetEn).Button1.PerformClick()
+                            Dim d = DirectCast(f, Nrreg)
+                            d.ComboBox1.SelectedItem = "J"
+                            d.txtnrrcf1i.SelectedItem = "12"
+                            d.txtnrrcf2i.Text = "5a"
+                            d.Button1.PerformClick()
+                            Assert.True(d.Visible)
+                            d.txtnrrcf2i.Text = "55"
+                            d.txtnrrcf3i.SelectedItem = "2009"
+                            d.Button1.PerformClick()
                         End Sub)
-        Assert.Equal({"Beta Trans", "Delta Soft"}, found)
+        Assert.Equal({"profir.tipju = 'J ' and profir.jude = 12 and profir.ninm = 55 and profir.an = 2009"}, conditions)
+    End Sub
+
+    <Fact>
+    Public Sub TheEnglishSearchNarrowsTheListByCounty()
+        For Each tick As Action(Of CheckedListBox, String) In {New Action(Of CheckedListBox, String)(AddressOf Check), AddressOf Press}
+            Dim found As String() = Nothing
+            Ui.Run(Sub()
+                       p.fcEn = New CautareEn
+                       p.fcEn.Show()
+                       p.fcEn.ListBox1.SelectedIndex = 0
+                       p.fcEn.Button3.PerformClick()
+                       p.fcEn.Button1.PerformClick()
+                       found = Names(En.dg)
+                       En.ToolStripButton16.PerformClick()
+                   End Sub, Sub(f)
+                                tick(DirectCast(f, JudetEn).cbl1, "Cluj")
+                                DirectCast(f, JudetEn).Button1.PerformClick()
+                                If f.Visible Then f.Close()
+                            End Sub)
+            Assert.Equal({"Beta Trans", "Delta Soft"}, found)
+        Next
     End Sub
 End Class
