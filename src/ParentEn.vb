@@ -375,6 +375,15 @@ Public Class ParentEn
   End Sub
 
   ''' <summary>
+  ''' An export disables the grid while its thread reads the list and the database. The two strips
+  ''' follow the grid, so that no move, search, tick or second export runs beside it.
+  ''' </summary>
+  Private Sub dg_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg.EnabledChanged
+    BindingNavigator1.Enabled = dg.Enabled
+    BindingNavigator2.Enabled = dg.Enabled
+  End Sub
+
+  ''' <summary>
   ''' The search dialog is reused while it exists and recreated once disposed. It is always shown
   ''' modally.
   ''' </summary>
@@ -461,6 +470,8 @@ Public Class ParentEn
   ''' trace.
   ''' </summary>
   Public Sub UmpleLista()
+    ' Declared before Try, so that Finally closes the sheet's file whatever stops the writing.
+    Dim sw As StreamWriter = Nothing
     Try
       ' The preview is rewritten to the same temp file on every row change and deleted when the
       ' form closes.
@@ -468,7 +479,7 @@ Public Class ParentEn
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
       Dim s As New BufferedStream(fs)
       ' Unicode writes UTF-16 with a byte order mark, which lets the browser detect the encoding.
-      Dim sw As New StreamWriter(s, System.Text.Encoding.Unicode)
+      sw = New StreamWriter(s, System.Text.Encoding.Unicode)
 
       sw.WriteLine("<html>")
       sw.WriteLine("<head>")
@@ -501,7 +512,7 @@ Public Class ParentEn
       sw.WriteLine("      font-size: 11pt;")
       sw.WriteLine("      font-weight: bold;")
       sw.WriteLine("  }")
-      sw.WriteLine("  .info_table.left")
+      sw.WriteLine("  .info_table .left")
       sw.WriteLine("  {")
       sw.WriteLine("      width: 220px;")
       sw.WriteLine("      font-weight: bold;")
@@ -550,70 +561,72 @@ Public Class ParentEn
         com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "proreg.idf"))
         com.Parameters("@id").Value = id
         drsc = com.ExecuteReader
-        drsc.Read()
-        vCounty = drsc(0).ToString
-        vLocal = drsc(1).ToString
-        vStr = drsc(2).ToString
-        vNr = drsc(3).ToString
-        vBl = drsc(4).ToString
-        vSc = drsc(5).ToString
-        vEt = drsc(6).ToString
-        vAp = drsc(7).ToString
-        vCodp = drsc(8).ToString.Trim
-        ' Pads the code to six digits: "12345" becomes "012345". An empty code becomes "000000",
-        ' so the postal part is always present.
-        While vCodp.Length < 6
-          vCodp = "0" + vCodp
-        End While
-        ' Each part is added only when it has text. Example: street "Main", Nr "5", city "X",
-        ' county "Y", code "012345" gives "Main Nr. 5, X, Y, 012345".
-        Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+        ' A firm with no address row gets no address part.
+        If drsc.Read() Then
+          vCounty = drsc(0).ToString
+          vLocal = drsc(1).ToString
+          vStr = drsc(2).ToString
+          vNr = drsc(3).ToString
+          vBl = drsc(4).ToString
+          vSc = drsc(5).ToString
+          vEt = drsc(6).ToString
+          vAp = drsc(7).ToString
+          vCodp = drsc(8).ToString.Trim
+          ' Pads the code to six digits: "12345" becomes "012345". An empty code becomes "000000",
+          ' so the postal part is always present.
+          While vCodp.Length < 6
+            vCodp = "0" + vCodp
+          End While
+          ' Each part is added only when it has text. Example: street "Main", Nr "5", city "X",
+          ' county "Y", code "012345" gives "Main Nr. 5, X, Y, 012345".
+          Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
 
-        sw.WriteLine("      <tr>")
-        sw.WriteLine("          <td class='header' colspan='2'>Contact Information</td>")
-        sw.WriteLine("      </tr>")
+          sw.WriteLine("      <tr>")
+          sw.WriteLine("          <td class='header' colspan='2'>Contact Information</td>")
+          sw.WriteLine("      </tr>")
 
 
-        sw.WriteLine("      <tr>")
-        sw.WriteLine("          <td class='left'>Address</td>")
-        sw.WriteLine("          <td>" & vAdresaF & "</td>")
-        sw.WriteLine("      </tr>")
-        sw.WriteLine("      <tr>")
-        sw.WriteLine("          <td class='left'>Phone number</td>")
-        sw.WriteLine("          <td>" & drsc(9).ToString.Trim & "</td>")
-        sw.WriteLine("      </tr>")
-        sw.WriteLine("      <tr>")
-        sw.WriteLine("          <td class='left'>Fax number</td>")
-        sw.WriteLine("          <td>" & drsc(10).ToString.Trim & "</td>")
-        sw.WriteLine("      </tr>")
-        Dim Dc = drsc(11).ToString.Trim.Replace(" ", "").Split(";")
-        sw.WriteLine("      <tr>")
-        sw.WriteLine("          <td class='left'>E-mail</td>")
-        sw.WriteLine("          <td>")
-        Dim headerCount = False
-        For Each str As String In Dc
-          If headerCount = True Then
-            sw.WriteLine("; ")
-          End If
-          sw.Write("<a href='mailto:" & str & "'>" & str & "</a>")
-          headerCount = True
-        Next
-        sw.WriteLine("</td>")
-        sw.WriteLine("      </tr>")
-        Dim Wc = drsc(12).ToString.Trim.Replace(" ", "").Split(";")
-        sw.WriteLine("      <tr>")
-        sw.WriteLine("          <td class='left'>Website</td>")
-        sw.WriteLine("          <td>")
-        Dim headerCount2 = False
-        For Each str As String In Wc
-          If headerCount2 = True Then
-            sw.WriteLine("; ")
-          End If
-          sw.Write("<a href='http://" & str & "' target='_blank'>" & str & "</a>")
-          headerCount2 = True
-        Next
-        sw.WriteLine("</td>")
-        sw.WriteLine("      </tr>")
+          sw.WriteLine("      <tr>")
+          sw.WriteLine("          <td class='left'>Address</td>")
+          sw.WriteLine("          <td>" & vAdresaF & "</td>")
+          sw.WriteLine("      </tr>")
+          sw.WriteLine("      <tr>")
+          sw.WriteLine("          <td class='left'>Phone number</td>")
+          sw.WriteLine("          <td>" & drsc(9).ToString.Trim & "</td>")
+          sw.WriteLine("      </tr>")
+          sw.WriteLine("      <tr>")
+          sw.WriteLine("          <td class='left'>Fax number</td>")
+          sw.WriteLine("          <td>" & drsc(10).ToString.Trim & "</td>")
+          sw.WriteLine("      </tr>")
+          Dim Dc = drsc(11).ToString.Trim.Replace(" ", "").Split(";")
+          sw.WriteLine("      <tr>")
+          sw.WriteLine("          <td class='left'>E-mail</td>")
+          sw.WriteLine("          <td>")
+          Dim headerCount = False
+          For Each str As String In Dc
+            If headerCount = True Then
+              sw.WriteLine("; ")
+            End If
+            sw.Write("<a href='mailto:" & str & "'>" & str & "</a>")
+            headerCount = True
+          Next
+          sw.WriteLine("</td>")
+          sw.WriteLine("      </tr>")
+          Dim Wc = drsc(12).ToString.Trim.Replace(" ", "").Split(";")
+          sw.WriteLine("      <tr>")
+          sw.WriteLine("          <td class='left'>Website</td>")
+          sw.WriteLine("          <td>")
+          Dim headerCount2 = False
+          For Each str As String In Wc
+            If headerCount2 = True Then
+              sw.WriteLine("; ")
+            End If
+            sw.Write("<a href='http://" & str & "' target='_blank'>" & str & "</a>")
+            headerCount2 = True
+          Next
+          sw.WriteLine("</td>")
+          sw.WriteLine("      </tr>")
+        End If
         drsc.Close()
       End If
       sw.WriteLine("</table>")
@@ -692,6 +705,11 @@ Public Class ParentEn
     Catch ex As Exception
       MessageBox.Show(ex.Message & ex.StackTrace)
     Finally
+      ' A sheet that failed part way leaves neither its file nor its readers open.
+      If sw IsNot Nothing Then sw.Close()
+      If drc IsNot Nothing Then drc.Close()
+      If drsc IsNot Nothing Then drsc.Close()
+      If drsssc IsNot Nothing Then drsssc.Close()
     End Try
   End Sub
 
@@ -759,25 +777,27 @@ Public Class ParentEn
             com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "proreg.idf"))
             com.Parameters("@id").Value = id
             drsc = com.ExecuteReader
-            drsc.Read()
-            vCounty = drsc(0).ToString
-            vLocal = drsc(1).ToString
-            vStr = drsc(2).ToString
-            vNr = drsc(3).ToString
-            vBl = drsc(4).ToString
-            vSc = drsc(5).ToString
-            vEt = drsc(6).ToString
-            vAp = drsc(7).ToString
-            vCodp = drsc(8).ToString.Trim
-            While vCodp.Length < 6
-              vCodp = "0" + vCodp
-            End While
-            Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
-            sw.WriteLine("Address:" & vbTab & vbTab & vAdresaF)
-            sw.WriteLine("Phone number:" & vbTab & vbTab & drsc(9).ToString.Trim)
-            sw.WriteLine("Fax number:" & vbTab & vbTab & drsc(10).ToString.Trim)
-            sw.WriteLine("E-mail:" & vbTab & vbTab & vbTab & drsc(11).ToString.Trim)
-            sw.WriteLine("Website:" & vbTab & vbTab & drsc(12).ToString.Trim)
+            ' A firm with no address row gets no address part.
+            If drsc.Read() Then
+              vCounty = drsc(0).ToString
+              vLocal = drsc(1).ToString
+              vStr = drsc(2).ToString
+              vNr = drsc(3).ToString
+              vBl = drsc(4).ToString
+              vSc = drsc(5).ToString
+              vEt = drsc(6).ToString
+              vAp = drsc(7).ToString
+              vCodp = drsc(8).ToString.Trim
+              While vCodp.Length < 6
+                vCodp = "0" + vCodp
+              End While
+              Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+              sw.WriteLine("Address:" & vbTab & vbTab & vAdresaF)
+              sw.WriteLine("Phone number:" & vbTab & vbTab & drsc(9).ToString.Trim)
+              sw.WriteLine("Fax number:" & vbTab & vbTab & drsc(10).ToString.Trim)
+              sw.WriteLine("E-mail:" & vbTab & vbTab & vbTab & drsc(11).ToString.Trim)
+              sw.WriteLine("Website:" & vbTab & vbTab & drsc(12).ToString.Trim)
+            End If
             drsc.Close()
           End If
 
@@ -822,13 +842,20 @@ Public Class ParentEn
         End If 'grd cbox
       Next j
       sw.Close()
-    Catch
-      Invoke(New MethodInvoker(Sub()
+    Catch ex As Exception
+      ' The file is closed, so that it keeps what was written and is free again.
+      If sw IsNot Nothing Then sw.Close()
+      ' An error other than the abort of Stop Export is shown with its cause. Only then does the
+      ' thread wait for the window, since Stop Export waits for the thread.
+      If Not TypeOf ex Is System.Threading.ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+      BeginInvoke(New MethodInvoker(Sub()
       Me.Cursor = Cursors.Default
       dg.Enabled = True
+      narata()
       End Sub))
     Finally
-      Invoke(New MethodInvoker(Sub()
+      ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+      BeginInvoke(New MethodInvoker(Sub()
       ' The labels hold the progress counts. A run that stops before the last checked row leaves
       ' ii below it and ends in the "Stopped export" message.
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
@@ -1381,12 +1408,19 @@ Public Class ParentEn
       cm.ExecuteNonQuery()
       cn.Close()
   Catch ex As Exception
-    Invoke(New MethodInvoker(Sub()
+    ' The temp file is closed, so that it can be deleted and made again by the next export.
+    If tempTable IsNot Nothing Then tempTable.Close()
+    ' An error other than the abort of Stop Export is shown with its cause. Only then does the
+    ' thread wait for the window, since Stop Export waits for the thread.
+    If Not TypeOf ex Is System.Threading.ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+    BeginInvoke(New MethodInvoker(Sub()
     Me.Cursor = Cursors.Default
     dg.Enabled = True
+    narata()
     End Sub))
     Finally
-      Invoke(New MethodInvoker(Sub()
+      ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+      BeginInvoke(New MethodInvoker(Sub()
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
         If i = 0 Then
           MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1487,26 +1521,33 @@ Public Class ParentEn
             com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "proreg.idf"))
             com.Parameters("@id").Value = id
             drsc = com.ExecuteReader
-            drsc.Read()
-            vCounty = drsc(0).ToString
-            vLocal = drsc(1).ToString
-            vStr = drsc(2).ToString
-            vNr = drsc(3).ToString
-            vBl = drsc(4).ToString
-            vSc = drsc(5).ToString
-            vEt = drsc(6).ToString
-            vAp = drsc(7).ToString
-            vCodp = drsc(8).ToString.Trim
-            While vCodp.Length < 6
-              vCodp = "0" + vCodp
-            End While
-            Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
-            sw.WriteLine("<td>" & vAdresaF & "</td>")
-            sw.WriteLine("<td>" & drsc(9).ToString.Trim & "</td>")
-            sw.WriteLine("<td>" & drsc(10).ToString.Trim & "</td>")
-            sw.WriteLine("<td>" & drsc(11).ToString.Trim & "</td>")
-            sw.WriteLine("<td>" & drsc(12).ToString.Trim & "</td>")
+            ' A firm with no address row gets no address part.
+            If drsc.Read() Then
+              vCounty = drsc(0).ToString
+              vLocal = drsc(1).ToString
+              vStr = drsc(2).ToString
+              vNr = drsc(3).ToString
+              vBl = drsc(4).ToString
+              vSc = drsc(5).ToString
+              vEt = drsc(6).ToString
+              vAp = drsc(7).ToString
+              vCodp = drsc(8).ToString.Trim
+              While vCodp.Length < 6
+                vCodp = "0" + vCodp
+              End While
+              Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+              sw.WriteLine("<td>" & vAdresaF & "</td>")
+              sw.WriteLine("<td>" & drsc(9).ToString.Trim & "</td>")
+              sw.WriteLine("<td>" & drsc(10).ToString.Trim & "</td>")
+              sw.WriteLine("<td>" & drsc(11).ToString.Trim & "</td>")
+              sw.WriteLine("<td>" & drsc(12).ToString.Trim & "</td>")
+            Else
+              ' Empty cells keep the later values under their own headers.
+              sw.WriteLine("<td></td><td></td><td></td><td></td><td></td>")
+            End If
             drsc.Close()
+          Else
+            sw.WriteLine("<td></td><td></td><td></td><td></td><td></td>")
           End If
 
 
@@ -1514,10 +1555,14 @@ Public Class ParentEn
           vNrReg = drc(3).ToString
           If vNrReg.Trim() <> "/0/0/0" And vNrReg.Trim <> String.Empty Then
             sw.WriteLine("<td>" & vNrReg.Trim & "</td>")
+          Else
+            sw.WriteLine("<td></td>")
           End If
           vCodFiscal = drc(4).ToString
           If vCodFiscal.Trim() <> "0" Then
             sw.WriteLine("<td>" & vCodFiscal & "</td></td>")
+          Else
+            sw.WriteLine("<td></td>")
           End If
 
           sw.WriteLine(String.Empty)
@@ -1537,8 +1582,12 @@ Public Class ParentEn
           If drsssc.HasRows Then
             drsssc.Read()
             sw.WriteLine("<td>(" & drsssc(0).ToString & ") " & drsssc(1).ToString & "</td>")
+          Else
+            sw.WriteLine("<td></td>")
           End If
           drsssc.Close()
+        Else
+          sw.WriteLine("<td></td>")
         End If
 
         sw.WriteLine("</tr>")
@@ -1549,13 +1598,20 @@ Public Class ParentEn
       sw.WriteLine("</body>")
       sw.WriteLine("</html>")
       sw.Close()
-    Catch
-      Invoke(New MethodInvoker(Sub()
+    Catch ex As Exception
+      ' The file is closed, so that it keeps what was written and is free again.
+      If sw IsNot Nothing Then sw.Close()
+      ' An error other than the abort of Stop Export is shown with its cause. Only then does the
+      ' thread wait for the window, since Stop Export waits for the thread.
+      If Not TypeOf ex Is System.Threading.ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+      BeginInvoke(New MethodInvoker(Sub()
       Me.Cursor = Cursors.Default
       dg.Enabled = True
+      narata()
       End Sub))
     Finally
-      Invoke(New MethodInvoker(Sub()
+      ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+      BeginInvoke(New MethodInvoker(Sub()
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
         If i = 0 Then
           MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1643,7 +1699,7 @@ Public Class ParentEn
       sw.WriteLine("      font-size: 11pt;")
       sw.WriteLine("      font-weight: bold;")
       sw.WriteLine("  }")
-      sw.WriteLine("  .info_table.left")
+      sw.WriteLine("  .info_table .left")
       sw.WriteLine("  {")
       sw.WriteLine("      width: 220px;")
       sw.WriteLine("      font-weight: bold;")
@@ -1676,47 +1732,49 @@ Public Class ParentEn
             com.Parameters.Add(New OleDb.OleDbParameter("@id", OleDb.OleDbType.Integer, 4, "proreg.idf"))
             com.Parameters("@id").Value = id
             drsc = com.ExecuteReader
-            drsc.Read()
-            vCounty = drsc(0).ToString
-            vLocal = drsc(1).ToString
-            vStr = drsc(2).ToString
-            vNr = drsc(3).ToString
-            vBl = drsc(4).ToString
-            vSc = drsc(5).ToString
-            vEt = drsc(6).ToString
-            vAp = drsc(7).ToString
-            vCodp = drsc(8).ToString.Trim
+            ' A firm with no address row gets no address part.
+            If drsc.Read() Then
+              vCounty = drsc(0).ToString
+              vLocal = drsc(1).ToString
+              vStr = drsc(2).ToString
+              vNr = drsc(3).ToString
+              vBl = drsc(4).ToString
+              vSc = drsc(5).ToString
+              vEt = drsc(6).ToString
+              vAp = drsc(7).ToString
+              vCodp = drsc(8).ToString.Trim
 
-            While vCodp.Length < 6
-              vCodp = "0" + vCodp
-            End While
-            vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+              While vCodp.Length < 6
+                vCodp = "0" + vCodp
+              End While
+              vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
 
-            sw.WriteLine("      <tr>")
-            sw.WriteLine("          <td class='header' colspan='2'>Contact Information</td>")
-            sw.WriteLine("      </tr>")
+              sw.WriteLine("      <tr>")
+              sw.WriteLine("          <td class='header' colspan='2'>Contact Information</td>")
+              sw.WriteLine("      </tr>")
 
 
-            sw.WriteLine("      <tr>")
-            sw.WriteLine("          <td class='left' width='220'>Address</td>")
-            sw.WriteLine("          <td>" & vAdresaF & "</td>")
-            sw.WriteLine("      </tr>")
-            sw.WriteLine("      <tr>")
-            sw.WriteLine("          <td class='left'>Phone number</td>")
-            sw.WriteLine("          <td>" & drsc(9).ToString.Trim & "</td>")
-            sw.WriteLine("      </tr>")
-            sw.WriteLine("      <tr>")
-            sw.WriteLine("          <td class='left'>Fax number</td>")
-            sw.WriteLine("          <td>" & drsc(10).ToString.Trim & "</td>")
-            sw.WriteLine("      </tr>")
-            sw.WriteLine("      <tr>")
-            sw.WriteLine("          <td class='left'>E-mail</td>")
-            sw.WriteLine("          <td>" & drsc(11).ToString.Trim & "</td>")
-            sw.WriteLine("      </tr>")
-            sw.WriteLine("      <tr>")
-            sw.WriteLine("          <td class='left'>Website</td>")
-            sw.WriteLine("          <td>" & drsc(12).ToString.Trim & "</td>")
-            sw.WriteLine("      </tr>")
+              sw.WriteLine("      <tr>")
+              sw.WriteLine("          <td class='left' width='220'>Address</td>")
+              sw.WriteLine("          <td>" & vAdresaF & "</td>")
+              sw.WriteLine("      </tr>")
+              sw.WriteLine("      <tr>")
+              sw.WriteLine("          <td class='left'>Phone number</td>")
+              sw.WriteLine("          <td>" & drsc(9).ToString.Trim & "</td>")
+              sw.WriteLine("      </tr>")
+              sw.WriteLine("      <tr>")
+              sw.WriteLine("          <td class='left'>Fax number</td>")
+              sw.WriteLine("          <td>" & drsc(10).ToString.Trim & "</td>")
+              sw.WriteLine("      </tr>")
+              sw.WriteLine("      <tr>")
+              sw.WriteLine("          <td class='left'>E-mail</td>")
+              sw.WriteLine("          <td>" & drsc(11).ToString.Trim & "</td>")
+              sw.WriteLine("      </tr>")
+              sw.WriteLine("      <tr>")
+              sw.WriteLine("          <td class='left'>Website</td>")
+              sw.WriteLine("          <td>" & drsc(12).ToString.Trim & "</td>")
+              sw.WriteLine("      </tr>")
+            End If
           drsc.Close()
         End If
         sw.WriteLine("</table>")
@@ -1790,13 +1848,20 @@ Public Class ParentEn
       sw.WriteLine("</body>")
       sw.WriteLine("</html>")
       sw.Close()
-    Catch
-      Invoke(New MethodInvoker(Sub()
+    Catch ex As Exception
+      ' The file is closed, so that it keeps what was written and is free again.
+      If sw IsNot Nothing Then sw.Close()
+      ' An error other than the abort of Stop Export is shown with its cause. Only then does the
+      ' thread wait for the window, since Stop Export waits for the thread.
+      If Not TypeOf ex Is System.Threading.ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+      BeginInvoke(New MethodInvoker(Sub()
       Me.Cursor = Cursors.Default
       dg.Enabled = True
+      narata()
       End Sub))
     Finally
-      Invoke(New MethodInvoker(Sub()
+      ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+      BeginInvoke(New MethodInvoker(Sub()
       If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
         If i = 0 Then
           MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1854,12 +1919,14 @@ Public Class ParentEn
           ' cale and nt are read by umpleraportmdb, so they are set before Start.
           cale = objSaveFileDialog.FileName
           ' The table name comes from the clock with no zero padding. Example: 5 March at 14:07:09
-          ' gives "ProBusiness351479".
-          nt = "ProBusiness" & Now.Month & Now.Day & Now.Hour & Now.Minute & Now.Second
+          ' gives "ProBusiness351479". The clock is read once, so both assignments give the name of
+          ' the table that the worker makes.
+          Dim acum = Now
+          nt = "ProBusiness" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
           MyThreadExport.IsBackground = True
           MyThreadExport.Start()
           cale = objSaveFileDialog.FileName
-          nt = "ProBusiness" & Now.Month & Now.Day & Now.Hour & Now.Minute & Now.Second
+          nt = "ProBusiness" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
        ElseIf Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower() = "xls" Then
           MyThreadExport = New System.Threading.Thread(AddressOf umpleraportxls)
           vexp = objSaveFileDialog.FileName
@@ -1890,6 +1957,8 @@ Public Class ParentEn
     ' stopped export keeps the companies written so far.
     If Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower() = "mdb" Then
       MyThreadExport.Abort()
+      ' The thread is waited for, so that it no longer writes the temp file imported here.
+      MyThreadExport.Join()
       MyThreadExport = Nothing
         ' Closing flushes the buffered rows so the text driver sees them.
         tempTable.Close()
@@ -1908,6 +1977,7 @@ Public Class ParentEn
         End If
     Else
       MyThreadExport.Abort()
+      MyThreadExport.Join()
       MyThreadExport = Nothing
       ' sw is the class field shared by the txt, xls and HTML writers, so closing it here flushes
       ' the part already written.
@@ -1918,6 +1988,7 @@ Public Class ParentEn
     End If
     Me.Refresh()
     Catch ex As Exception
+      MessageBox.Show(ex.Message)
     End Try
 
 
@@ -1931,7 +2002,7 @@ Public Class ParentEn
   Private Sub dg_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles dg.KeyPress
     Dim i As Integer
     Dim cuv As String
-    cuv = e.KeyChar
+    cuv = Char.ToLower(e.KeyChar)
     Dim lu As Integer = cuv.Length
     For i = 0 To dv.Count - 1
       If dv.Item(i)(2).ToString.Trim.ToLower.Length >= lu Then

@@ -412,6 +412,15 @@ Public Class ParentRo
         End If
     End Sub
 
+    ''' <summary>
+    ''' An export disables the grid while its thread reads the list and the database. The two
+    ''' strips follow the grid, so that no move, search, tick or second export runs beside it.
+    ''' </summary>
+    Private Sub dg_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg.EnabledChanged
+        BindingNavigator1.Enabled = dg.Enabled
+        BindingNavigator2.Enabled = dg.Enabled
+    End Sub
+
     Private Sub ToolStripButton15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton15.Click
         ' The search form is reused unless it was never created or has been disposed.
         If IsNothing(p.fc) OrElse p.fc.IsDisposed Then
@@ -491,6 +500,8 @@ Public Class ParentRo
     ''' ToolStripButton17 prints this same page.
     ''' </summary>
     Sub UmpleLista()
+        ' Declared before Try, so that Finally closes the sheet's file whatever stops the writing.
+        Dim sw As StreamWriter = Nothing
         Try
 
             ' Every call overwrites the same file, because FileMode.Create truncates it.
@@ -499,7 +510,7 @@ Public Class ParentRo
             Dim bs As New BufferedStream(fs)
             ' UTF-16 with a byte order mark, so the browser reads the encoding from the file
             ' itself.
-            Dim sw As New StreamWriter(bs, System.Text.Encoding.Unicode)
+            sw = New StreamWriter(bs, System.Text.Encoding.Unicode)
             sw.WriteLine("<html>")
 
             sw.WriteLine("<head>")
@@ -532,7 +543,7 @@ Public Class ParentRo
             sw.WriteLine("      font-size: 11pt;")
             sw.WriteLine("      font-weight: bold;")
             sw.WriteLine("  }")
-            sw.WriteLine("  .info_table.left")
+            sw.WriteLine("  .info_table .left")
             sw.WriteLine("  {")
             sw.WriteLine("      width: 220px;")
             sw.WriteLine("      font-weight: bold;")
@@ -577,89 +588,91 @@ Public Class ParentRo
                 com.Parameters.Add(New OleDbParameter("@id", OleDbType.Integer, 4, "proreg.idf"))
                 com.Parameters("@id").Value = id
                 drsc = com.ExecuteReader
-                drsc.Read()
+                ' A firm with no address row gets no address part.
+                If drsc.Read() Then
 
-                vJudet = drsc(0).ToString
-                vLocal = drsc(1).ToString
-                vStr = drsc(2).ToString
-                vNr = drsc(3).ToString
-                vBl = drsc(4).ToString
-                vSc = drsc(5).ToString
-                vEt = drsc(6).ToString
-                vAp = drsc(7).ToString
-                vCodp = drsc(8).ToString.Trim
-                ' The postal code is left-padded with zeros to six characters, e.g. "123" becomes
-                ' "000123". An empty code becomes "000000", so the postal part of the address is
-                ' always present.
-                While vCodp.Length < 6
-                    vCodp = "0" & vCodp
-                End While
+                    vJudet = drsc(0).ToString
+                    vLocal = drsc(1).ToString
+                    vStr = drsc(2).ToString
+                    vNr = drsc(3).ToString
+                    vBl = drsc(4).ToString
+                    vSc = drsc(5).ToString
+                    vEt = drsc(6).ToString
+                    vAp = drsc(7).ToString
+                    vCodp = drsc(8).ToString.Trim
+                    ' The postal code is left-padded with zeros to six characters, e.g. "123" becomes
+                    ' "000123". An empty code becomes "000000", so the postal part of the address is
+                    ' always present.
+                    While vCodp.Length < 6
+                        vCodp = "0" & vCodp
+                    End While
 
-                ' Parts are added only when they are not blank. The street comes first, then the
-                ' labelled Nr., Bl., Sc., Et. and Ap., then locality, county and postal code, each
-                ' after a comma. For example, street S, number 5, locality L and code 123 with
-                ' nothing else give "S Nr. 5, L, 000123".
-                Dim vAdresa = _
-                    IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                    IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                    ' Parts are added only when they are not blank. The street comes first, then the
+                    ' labelled Nr., Bl., Sc., Et. and Ap., then locality, county and postal code, each
+                    ' after a comma. For example, street S, number 5, locality L and code 123 with
+                    ' nothing else give "S Nr. 5, L, 000123".
+                    Dim vAdresa = _
+                        IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
+                        IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
 
 
-                sw.WriteLine("      <tr>")
-                sw.WriteLine("          <td class='header' colspan='2'>Coordonate</td>")
-                sw.WriteLine("      </tr>")
-                sw.WriteLine("      <tr>")
-                sw.WriteLine("          <td class='left' width='220'>Adresa</td>")
-                sw.WriteLine("          <td>" & vAdresa & "</td>")
-                sw.WriteLine("      </tr>")
-                sw.WriteLine("      <tr>")
-                sw.WriteLine("          <td class='left'>Telefon</td>")
-                sw.WriteLine("          <td>" & drsc(9).ToString.Trim() & "</td>")
-                sw.WriteLine("      </tr>")
-                sw.WriteLine("      <tr>")
-                sw.WriteLine("          <td class='left'>Fax</td>")
-                sw.WriteLine("          <td>" & drsc(10).ToString.Trim() & "</td>")
-                sw.WriteLine("      </tr>")
+                    sw.WriteLine("      <tr>")
+                    sw.WriteLine("          <td class='header' colspan='2'>Coordonate</td>")
+                    sw.WriteLine("      </tr>")
+                    sw.WriteLine("      <tr>")
+                    sw.WriteLine("          <td class='left' width='220'>Adresa</td>")
+                    sw.WriteLine("          <td>" & vAdresa & "</td>")
+                    sw.WriteLine("      </tr>")
+                    sw.WriteLine("      <tr>")
+                    sw.WriteLine("          <td class='left'>Telefon</td>")
+                    sw.WriteLine("          <td>" & drsc(9).ToString.Trim() & "</td>")
+                    sw.WriteLine("      </tr>")
+                    sw.WriteLine("      <tr>")
+                    sw.WriteLine("          <td class='left'>Fax</td>")
+                    sw.WriteLine("          <td>" & drsc(10).ToString.Trim() & "</td>")
+                    sw.WriteLine("      </tr>")
 
-                ' Spaces are removed and the field is split on ';', so "a; b" gives two links, a
-                ' and b. An empty field still yields one empty link.
-                Dim email = drsc(11).ToString.Trim().Replace(" ", "").Split(";")
-                sw.WriteLine("      <tr>")
-                sw.WriteLine("          <td class='left'>E-mail</td>")
-                sw.WriteLine("          <td>")
-                Dim first = False
-                For Each value As String In email
-                    ' The separator is written before every link except the first.
-                    If first = True Then
-                        sw.WriteLine("; ")
-                    End If
-                    sw.Write("<a href='mailto:" & value & "'>" & value & "</a>")
-                    first = True
-                Next
-                sw.WriteLine("</td>")
-                sw.WriteLine("      </tr>")
+                    ' Spaces are removed and the field is split on ';', so "a; b" gives two links, a
+                    ' and b. An empty field still yields one empty link.
+                    Dim email = drsc(11).ToString.Trim().Replace(" ", "").Split(";")
+                    sw.WriteLine("      <tr>")
+                    sw.WriteLine("          <td class='left'>E-mail</td>")
+                    sw.WriteLine("          <td>")
+                    Dim first = False
+                    For Each value As String In email
+                        ' The separator is written before every link except the first.
+                        If first = True Then
+                            sw.WriteLine("; ")
+                        End If
+                        sw.Write("<a href='mailto:" & value & "'>" & value & "</a>")
+                        first = True
+                    Next
+                    sw.WriteLine("</td>")
+                    sw.WriteLine("      </tr>")
 
-                Dim web = drsc(12).ToString.Trim().Replace(" ", "").Split(";")
-                sw.WriteLine("      <tr>")
-                sw.WriteLine("          <td class='left'>Website</td>")
-                sw.WriteLine("          <td>")
-                first = False
-                For Each value As String In web
-                    If first = True Then
-                        sw.WriteLine("; ")
-                    End If
-                    sw.Write("<a href='http://" & value & "' target='_blank'>" & value & "</a>")
-                    first = True
-                Next
+                    Dim web = drsc(12).ToString.Trim().Replace(" ", "").Split(";")
+                    sw.WriteLine("      <tr>")
+                    sw.WriteLine("          <td class='left'>Website</td>")
+                    sw.WriteLine("          <td>")
+                    first = False
+                    For Each value As String In web
+                        If first = True Then
+                            sw.WriteLine("; ")
+                        End If
+                        sw.Write("<a href='http://" & value & "' target='_blank'>" & value & "</a>")
+                        first = True
+                    Next
 
-                sw.WriteLine("</td>")
-                sw.WriteLine("      </tr>")
+                    sw.WriteLine("</td>")
+                    sw.WriteLine("      </tr>")
+                End If
                 drsc.Close()
             End If
             sw.WriteLine("  </table>")
@@ -740,6 +753,11 @@ Public Class ParentRo
         Catch ex As Exception
             MessageBox.Show(ex.Message + ex.StackTrace)
         Finally
+            ' A sheet that failed part way leaves neither its file nor its readers open.
+            If sw IsNot Nothing Then sw.Close()
+            If drc IsNot Nothing Then drc.Close()
+            If drsc IsNot Nothing Then drsc.Close()
+            If drsssc IsNot Nothing Then drsssc.Close()
         End Try
     End Sub
 #Region "Export"
@@ -809,40 +827,42 @@ Public Class ParentRo
                         com.Parameters.Add(New OleDbParameter("@id", OleDbType.Integer, 4, "proreg.idf"))
                         com.Parameters("@id").Value = id
                         drsc = com.ExecuteReader
-                        drsc.Read()
+                        ' A firm with no address row gets no address part.
+                        If drsc.Read() Then
 
-                        vJudet = drsc(0).ToString
-                        vLocal = drsc(1).ToString
-                        vStr = drsc(2).ToString
-                        vNr = drsc(3).ToString
-                        vBl = drsc(4).ToString
-                        vSc = drsc(5).ToString
-                        vEt = drsc(6).ToString
-                        vAp = drsc(7).ToString
-                        vCodp = drsc(8).ToString.Trim
-                        While vCodp.Length < 6
-                            vCodp = "0" & vCodp
-                        End While
+                            vJudet = drsc(0).ToString
+                            vLocal = drsc(1).ToString
+                            vStr = drsc(2).ToString
+                            vNr = drsc(3).ToString
+                            vBl = drsc(4).ToString
+                            vSc = drsc(5).ToString
+                            vEt = drsc(6).ToString
+                            vAp = drsc(7).ToString
+                            vCodp = drsc(8).ToString.Trim
+                            While vCodp.Length < 6
+                                vCodp = "0" & vCodp
+                            End While
 
-                        Dim vAdresa = _
-                            IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                            Dim vAdresa = _
+                                IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
 
-                        ' The tab counts line the values up at column 24 with 8-column tab stops.
-                        ' "Adresa:" has 7 characters and needs three tabs; "Telefon:" has 8 and
-                        ' needs two.
-                        sw.WriteLine("Adresa:" & vbTab & vbTab & vbTab & vAdresa)
-                        sw.WriteLine("Telefon:" & vbTab & vbTab & drsc(9).ToString.Trim())
-                        sw.WriteLine("Fax:" & vbTab & vbTab & vbTab & drsc(10).ToString.Trim())
-                        sw.WriteLine("E-mail:" & vbTab & vbTab & vbTab & drsc(11).ToString.Trim())
-                        sw.WriteLine("Website:" & vbTab & vbTab & drsc(12).ToString.Trim())
+                            ' The tab counts line the values up at column 24 with 8-column tab stops.
+                            ' "Adresa:" has 7 characters and needs three tabs; "Telefon:" has 8 and
+                            ' needs two.
+                            sw.WriteLine("Adresa:" & vbTab & vbTab & vbTab & vAdresa)
+                            sw.WriteLine("Telefon:" & vbTab & vbTab & drsc(9).ToString.Trim())
+                            sw.WriteLine("Fax:" & vbTab & vbTab & vbTab & drsc(10).ToString.Trim())
+                            sw.WriteLine("E-mail:" & vbTab & vbTab & vbTab & drsc(11).ToString.Trim())
+                            sw.WriteLine("Website:" & vbTab & vbTab & drsc(12).ToString.Trim())
+                        End If
                         drsc.Close()
                     End If
 
@@ -884,12 +904,19 @@ Public Class ParentRo
             Next
             sw.Close()
         Catch ex As Exception
-            Invoke(New MethodInvoker(Sub()
+            ' The file is closed, so that it keeps what was written and is free again.
+            If sw IsNot Nothing Then sw.Close()
+            ' An error other than the abort of Stop Export is shown with its cause. Only then does
+            ' the thread wait for the window, since Stop Export waits for the thread.
+            If Not TypeOf ex Is ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+            BeginInvoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            narata()
             End Sub))
         Finally
-            Invoke(New MethodInvoker(Sub()
+            ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+            BeginInvoke(New MethodInvoker(Sub()
             ' ii holds the number of firms written and it holds the number ticked. Equal values
             ' mean the loop ran to the end, or nothing was ticked when i = 0. A lower ii means the
             ' run was stopped or an exception ended it part way, and the "Export oprit" branch
@@ -1415,12 +1442,19 @@ Public Class ParentRo
             Ct.ExecuteNonQuery()
             Cn.Close()
         Catch ex As Exception
-            Invoke(New MethodInvoker(Sub()
+            ' The temp file is closed, so that it can be deleted and made again by the next export.
+            If tempTable IsNot Nothing Then tempTable.Close()
+            ' An error other than the abort of Stop Export is shown with its cause. Only then does
+            ' the thread wait for the window, since Stop Export waits for the thread.
+            If Not TypeOf ex Is ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+            BeginInvoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            narata()
             End Sub))
         Finally
-            Invoke(New MethodInvoker(Sub()
+            ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+            BeginInvoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
                     Dim re As DialogResult
@@ -1486,7 +1520,8 @@ Public Class ParentRo
             sw.WriteLine("<title></title>")
             sw.WriteLine("</head>")
             sw.WriteLine("<body>")
-            ' The header row lists thirteen columns in a fixed order.
+            ' The header row lists thirteen columns in a fixed order. Each firm's row has a cell under
+            ' every one of them, empty where the firm has no value.
             sw.WriteLine("<table border='1'>")
             sw.WriteLine("<tr>")
             sw.WriteLine("  <td>Nume Firma</td>")
@@ -1530,48 +1565,59 @@ Public Class ParentRo
                         com.Parameters.Add(New OleDbParameter("@id", OleDbType.Integer, 4, "proreg.idf"))
                         com.Parameters("@id").Value = id
                         drsc = com.ExecuteReader
-                        drsc.Read()
+                        ' A firm with no address row gets no address part.
+                        If drsc.Read() Then
 
-                        vJudet = drsc(0).ToString
-                        vLocal = drsc(1).ToString
-                        vStr = drsc(2).ToString
-                        vNr = drsc(3).ToString
-                        vBl = drsc(4).ToString
-                        vSc = drsc(5).ToString
-                        vEt = drsc(6).ToString
-                        vAp = drsc(7).ToString
-                        vCodp = drsc(8).ToString.Trim
-                        While vCodp.Length < 6
-                            vCodp = "0" & vCodp
-                        End While
+                            vJudet = drsc(0).ToString
+                            vLocal = drsc(1).ToString
+                            vStr = drsc(2).ToString
+                            vNr = drsc(3).ToString
+                            vBl = drsc(4).ToString
+                            vSc = drsc(5).ToString
+                            vEt = drsc(6).ToString
+                            vAp = drsc(7).ToString
+                            vCodp = drsc(8).ToString.Trim
+                            While vCodp.Length < 6
+                                vCodp = "0" & vCodp
+                            End While
 
-                        Dim vAdresa = _
-                            IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                            Dim vAdresa = _
+                                IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
 
-                        sw.WriteLine("<td>" & vAdresa & "</td>")
-                        sw.WriteLine("<td>" & drsc(9).ToString.Trim() & "</td>")
-                        sw.WriteLine("<td>" & drsc(10).ToString.Trim() & "</td>")
-                        sw.WriteLine("<td>" & drsc(11).ToString.Trim() & "</td>")
-                        sw.WriteLine("<td>" & drsc(12).ToString.Trim() & "</td>")
+                            sw.WriteLine("<td>" & vAdresa & "</td>")
+                            sw.WriteLine("<td>" & drsc(9).ToString.Trim() & "</td>")
+                            sw.WriteLine("<td>" & drsc(10).ToString.Trim() & "</td>")
+                            sw.WriteLine("<td>" & drsc(11).ToString.Trim() & "</td>")
+                            sw.WriteLine("<td>" & drsc(12).ToString.Trim() & "</td>")
+                        Else
+                            ' Empty cells keep the later values under their own headers.
+                            sw.WriteLine("<td></td><td></td><td></td><td></td><td></td>")
+                        End If
                         drsc.Close()
+                    Else
+                        sw.WriteLine("<td></td><td></td><td></td><td></td><td></td>")
                     End If
 
                     sw.WriteLine("")
                     vNrReg = drc(3).ToString
                     If vNrReg.Trim <> "/0/0/0" And vNrReg.Trim <> String.Empty Then
                         sw.WriteLine("<td>" & vNrReg.Trim & "</td>")
+                    Else
+                        sw.WriteLine("<td></td>")
                     End If
                     vCodFiscal = drc(4).ToString
                     If vCodFiscal.Trim <> "0" Then
                         sw.WriteLine("<td>" & vCodFiscal & "</td></td>")
+                    Else
+                        sw.WriteLine("<td></td>")
                     End If
 
                     sw.WriteLine(String.Empty)
@@ -1590,8 +1636,12 @@ Public Class ParentRo
                         If drsssc.HasRows Then
                             drsssc.Read()
                             sw.WriteLine("<td>" & "(" & drsssc(0).ToString & ") " & drsssc(1).ToString & "</td>")
+                        Else
+                            sw.WriteLine("<td></td>")
                         End If
                         drsssc.Close()
+                    Else
+                        sw.WriteLine("<td></td>")
                     End If
                     sw.WriteLine("</tr>")
                     Invoke(New MethodInvoker(Sub() ii.Text = i))
@@ -1602,12 +1652,19 @@ Public Class ParentRo
             sw.WriteLine("</html>")
             sw.Close()
         Catch ex As Exception
-            Invoke(New MethodInvoker(Sub()
+            ' The file is closed, so that it keeps what was written and is free again.
+            If sw IsNot Nothing Then sw.Close()
+            ' An error other than the abort of Stop Export is shown with its cause. Only then does
+            ' the thread wait for the window, since Stop Export waits for the thread.
+            If Not TypeOf ex Is ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+            BeginInvoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            narata()
             End Sub))
         Finally
-            Invoke(New MethodInvoker(Sub()
+            ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+            BeginInvoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
                     Dim re As DialogResult
@@ -1699,7 +1756,7 @@ Public Class ParentRo
             sw.WriteLine("      font-size: 11pt;")
             sw.WriteLine("      font-weight: bold;")
             sw.WriteLine("  }")
-            sw.WriteLine("  .info_table.left")
+            sw.WriteLine("  .info_table .left")
             sw.WriteLine("  {")
             sw.WriteLine("      width: 220px;")
             sw.WriteLine("      font-weight: bold;")
@@ -1735,56 +1792,58 @@ Public Class ParentRo
                         com.Parameters.Add(New OleDbParameter("@id", OleDbType.Integer, 4, "proreg.idf"))
                         com.Parameters("@id").Value = id
                         drsc = com.ExecuteReader
-                        drsc.Read()
+                        ' A firm with no address row gets no address part.
+                        If drsc.Read() Then
 
-                        vJudet = drsc(0).ToString
-                        vLocal = drsc(1).ToString
-                        vStr = drsc(2).ToString
-                        vNr = drsc(3).ToString
-                        vBl = drsc(4).ToString
-                        vSc = drsc(5).ToString
-                        vEt = drsc(6).ToString
-                        vAp = drsc(7).ToString
-                        vCodp = drsc(8).ToString.Trim
-                        While vCodp.Length < 6
-                            vCodp = "0" & vCodp
-                        End While
-                        Dim vAdresa = _
-                            IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                            IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                            vJudet = drsc(0).ToString
+                            vLocal = drsc(1).ToString
+                            vStr = drsc(2).ToString
+                            vNr = drsc(3).ToString
+                            vBl = drsc(4).ToString
+                            vSc = drsc(5).ToString
+                            vEt = drsc(6).ToString
+                            vAp = drsc(7).ToString
+                            vCodp = drsc(8).ToString.Trim
+                            While vCodp.Length < 6
+                                vCodp = "0" & vCodp
+                            End While
+                            Dim vAdresa = _
+                                IIf(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " & vNr.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " & vBl.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " & vSc.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " & vEt.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
+                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
 
-                        sw.WriteLine("      <tr>")
-                        sw.WriteLine("          <td class='header' colspan='2'>Coordonate</td>")
-                        sw.WriteLine("      </tr>")
+                            sw.WriteLine("      <tr>")
+                            sw.WriteLine("          <td class='header' colspan='2'>Coordonate</td>")
+                            sw.WriteLine("      </tr>")
 
-                        sw.WriteLine("      <tr>")
-                        sw.WriteLine("          <td class='left' width='220'>Adresa</td>")
-                        sw.WriteLine("          <td>" & vAdresa & "</td>")
-                        sw.WriteLine("      </tr>")
-                        sw.WriteLine("      <tr>")
-                        sw.WriteLine("          <td class='left'>Telefon</td>")
-                        sw.WriteLine("          <td>" & drsc(9).ToString.Trim() & "</td>")
-                        sw.WriteLine("      </tr>")
-                        sw.WriteLine("      <tr>")
-                        sw.WriteLine("          <td class='left'>Fax</td>")
-                        sw.WriteLine("          <td>" & drsc(10).ToString.Trim() & "</td>")
-                        sw.WriteLine("      </tr>")
-                        sw.WriteLine("      <tr>")
-                        sw.WriteLine("          <td class='left'>E-mail</td>")
-                        sw.WriteLine("          <td>" & drsc(11).ToString.Trim() & "</td>")
-                        sw.WriteLine("      </tr>")
-                        sw.WriteLine("      <tr>")
-                        sw.WriteLine("          <td class='left'>Website</td>")
-                        sw.WriteLine("          <td>" & drsc(12).ToString.Trim() & "</td>")
-                        sw.WriteLine("      </tr>")
+                            sw.WriteLine("      <tr>")
+                            sw.WriteLine("          <td class='left' width='220'>Adresa</td>")
+                            sw.WriteLine("          <td>" & vAdresa & "</td>")
+                            sw.WriteLine("      </tr>")
+                            sw.WriteLine("      <tr>")
+                            sw.WriteLine("          <td class='left'>Telefon</td>")
+                            sw.WriteLine("          <td>" & drsc(9).ToString.Trim() & "</td>")
+                            sw.WriteLine("      </tr>")
+                            sw.WriteLine("      <tr>")
+                            sw.WriteLine("          <td class='left'>Fax</td>")
+                            sw.WriteLine("          <td>" & drsc(10).ToString.Trim() & "</td>")
+                            sw.WriteLine("      </tr>")
+                            sw.WriteLine("      <tr>")
+                            sw.WriteLine("          <td class='left'>E-mail</td>")
+                            sw.WriteLine("          <td>" & drsc(11).ToString.Trim() & "</td>")
+                            sw.WriteLine("      </tr>")
+                            sw.WriteLine("      <tr>")
+                            sw.WriteLine("          <td class='left'>Website</td>")
+                            sw.WriteLine("          <td>" & drsc(12).ToString.Trim() & "</td>")
+                            sw.WriteLine("      </tr>")
 
+                        End If
                         drsc.Close()
                     End If
                     sw.WriteLine("</table>")
@@ -1859,12 +1918,19 @@ Public Class ParentRo
             sw.WriteLine("</html>")
             sw.Close()
         Catch ex As Exception
-            Invoke(New MethodInvoker(Sub()
+            ' The file is closed, so that it keeps what was written and is free again.
+            If sw IsNot Nothing Then sw.Close()
+            ' An error other than the abort of Stop Export is shown with its cause. Only then does
+            ' the thread wait for the window, since Stop Export waits for the thread.
+            If Not TypeOf ex Is ThreadAbortException Then Invoke(New MethodInvoker(Sub() MessageBox.Show(ex.Message)))
+            BeginInvoke(New MethodInvoker(Sub()
             Cursor = Cursors.Default
             dg.Enabled = True
+            narata()
             End Sub))
         Finally
-            Invoke(New MethodInvoker(Sub()
+            ' BeginInvoke lets the thread end at once, so that Stop Export can wait for it.
+            BeginInvoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
                     Dim re As DialogResult
@@ -1930,12 +1996,14 @@ Public Class ParentRo
                     ' Access file and to name the table.
                     cale = objSaveFileDialog.FileName
                     ' The table name is the fixed prefix followed by the current month, day, hour,
-                    ' minute and second, each written without padding.
-                    nt = "ProBusiness2013" & Now.Month & Now.Day & Now.Hour & Now.Minute & Now.Second
+                    ' minute and second, each written without padding. The clock is read once, so
+                    ' both assignments give the name of the table that the worker makes.
+                    Dim acum = Now
+                    nt = "ProBusiness2013" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
                     MyThreadExport.IsBackground = True
                     MyThreadExport.Start()
                     cale = objSaveFileDialog.FileName
-                    nt = "ProBusiness2013" & Now.Month & Now.Day & Now.Hour & Now.Minute & Now.Second
+                    nt = "ProBusiness2013" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
                 ElseIf Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower = "xls" Then
                     MyThreadExport = New Thread(AddressOf umpleraportxls)
                     vexp = objSaveFileDialog.FileName
@@ -1961,6 +2029,8 @@ Public Class ParentRo
             ' The cleanup depends on the extension of the file chosen in the last export dialog.
             If Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower = "mdb" Then
                 MyThreadExport.Abort()
+                ' The thread is waited for, so that it no longer writes the temp file imported here.
+                MyThreadExport.Join()
                 MyThreadExport = Nothing
 
                 tempTable.Close()
@@ -1981,6 +2051,7 @@ Public Class ParentRo
                 End If
             Else
                 MyThreadExport.Abort()
+                MyThreadExport.Join()
                 MyThreadExport = Nothing
                 ' Closing the writer keeps the firms already written in the chosen file.
                 sw.Close()
@@ -1989,6 +2060,7 @@ Public Class ParentRo
             End If
             Me.Refresh()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region

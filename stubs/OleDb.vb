@@ -166,6 +166,8 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbDataReader
         Private ReadOnly reader As SqliteDataReader
+        ' As in Jet, a field can be read only while Read stands on a row.
+        Private onRow As Boolean
 
         Friend Sub New(ByVal reader As SqliteDataReader)
             Me.reader = reader
@@ -173,6 +175,7 @@ Namespace Global.System.Data.OleDb
 
         Default Public ReadOnly Property Item(ByVal i As Integer) As Object
             Get
+                If Not onRow Then Throw New InvalidOperationException("No data exists for the row/column.")
                 Return reader.GetValue(i)
             End Get
         End Property
@@ -184,7 +187,8 @@ Namespace Global.System.Data.OleDb
         End Property
 
         Public Function Read() As Boolean
-            Return reader.Read()
+            onRow = reader.Read()
+            Return onRow
         End Function
 
         Public Sub Close()

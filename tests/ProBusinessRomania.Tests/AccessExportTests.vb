@@ -44,4 +44,15 @@ Public Class AccessExportTests
         Assert.Equal("4120  - Lucrari de constructii : Cladiri" & vbTab & "4399  - Alte lucrari", tableEn(0)("Nace"))
         Assert.Equal(DBNull.Value, tableEn(1)("Equity"))
     End Sub
+
+    <Fact>
+    Public Sub AFailedAccessExportSaysWhyAndLeavesTheNextOneWorking()
+        Dim broken = Path.Combine(Ui.Folder, "notes.mdb")
+        IO.File.WriteAllText(broken, "These are notes, not a database." & vbCrLf & New String("-"c, 200))
+        Dim messages = Ui.Export(False, "umpleraportmdb", {"Alfa Construct"}, "cale", broken, "nt", "ProBusiness2013Broken")
+        Assert.Equal(2, messages.Count)
+        Assert.Equal("Export oprit ", messages(1))
+        messages = Ui.Export(False, "umpleraportmdb", {"Alfa Construct"}, "cale", Path.Combine(Ui.Folder, "after.mdb"), "nt", "ProBusiness2013After")
+        Assert.Equal({"Export reusit "}, messages)
+    End Sub
 End Class

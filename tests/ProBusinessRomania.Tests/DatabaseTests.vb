@@ -27,6 +27,38 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub AFirmWithNoAddressRowHasASheetAndAFullRowInTheExcelExport()
+        Ui.Run(Sub() Change("update proreg set idf = -3 where idf = 3"))
+        Try
+            For Each english In {False, True}
+                Dim messages = Ui.Run(Sub()
+                                          Dim grid = If(english, En.dg, Ro.dg)
+                                          Call If(english, En.ToolStripButton16, Ro.ToolStripButton16).PerformClick()
+                                          grid.CurrentCell = grid.Item(2, 3)
+                                      End Sub)
+                Assert.Empty(messages)
+                Assert.Contains("Gama Agro", Ui.Sheet())
+                Dim file = Path.Combine(Ui.Folder, "noaddress" & english & ".xls")
+                Ui.Export(english, "umpleraportxls", {"Gama Agro"}, "vexp", file)
+                ' The header row and the firm's row, each with thirteen cells.
+                Assert.Equal(26, Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(file), "<td>").Count)
+            Next
+        Finally
+            Ui.Run(Sub() Change("update proreg set idf = 3 where idf = -3"))
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Changes the database of the windows, as another program that shares it would.
+    ''' </summary>
+    Private Shared Sub Change(ByVal sql As String)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Ui.Folder, "ProBusiness.mdb"))
+            con.Open()
+            Call New Mono.Data.Sqlite.SqliteCommand(sql, con).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PrintPrintsTheSheetOfTheChosenFirmAfterYesOnly()
         Dim printed = Path.Combine(FileIO.SpecialDirectories.Temp, "print.htm")
         For Each english In {False, True}
@@ -98,7 +130,10 @@ Public Class DatabaseTests
                                   ' The worker waits for this thread while it shows a count, so Stop Export pressed
                                   ' as the count reaches 1 comes after the first firm and before the second.
                                   Dim stopAtOne As EventHandler = Sub()
-                                                                      If Ro.ii.Text = "1" Then Ro.stope.PerformButtonClick()
+                                                                      If Ro.ii.Text <> "1" Then Return
+                                                                      ' Nothing that moves or reloads the list can run beside the thread.
+                                                                      Assert.False(Ro.BindingNavigator1.Enabled OrElse Ro.BindingNavigator2.Enabled)
+                                                                      Ro.stope.PerformButtonClick()
                                                                   End Sub
                                   AddHandler Ro.ii.TextChanged, stopAtOne
                                   Ro.ToolStripButton8.PerformClick()
@@ -110,6 +145,7 @@ Public Class DatabaseTests
                                   RemoveHandler Ro.ii.TextChanged, stopAtOne
                               End Sub, Sub(dialog) Ui.SaveAs(dialog, file))
         Assert.Equal({"Export oprit"}, messages)
+        Assert.True(Ro.BindingNavigator1.Enabled AndAlso Ro.BindingNavigator2.Enabled)
         Dim text = IO.File.ReadAllText(file)
         Assert.Contains("Alfa Construct", text)
         Assert.DoesNotContain("Beta Trans", text)

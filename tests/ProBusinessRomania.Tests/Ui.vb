@@ -139,7 +139,14 @@ Public Module Ui
                        For i = 0 To fields.Length - 1 Step 2
                            SetField(window, fields(i), fields(i + 1))
                        Next
-                       CallPrivate(window, method)
+                       ' The export runs on a thread of its own, as ToolStripButton8 starts it; its last
+                       ' steps come back to this thread when the thread ends.
+                       Dim worker As New Thread(Sub() CallPrivate(window, method))
+                       worker.Start()
+                       Do While worker.IsAlive
+                           Application.DoEvents()
+                       Loop
+                       Application.DoEvents()
                    End Sub)
     End Function
 
