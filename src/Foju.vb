@@ -60,7 +60,7 @@ Public Class Foju
         Next
     End Sub
 
-    Private Sub Nomenclator_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Foju_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' When res is 0 the earlier choice is restored from fojul. Any other value opens with
         ' nothing checked.
         If Pro_Business_Romania.p.fc.res = 0 Then

@@ -15,7 +15,7 @@ Public Class JudetEn
     Dim tempnume, tempdesc As String
     Dim drv As DataRowView
     Public Judetl As String
-#Region "Goala"
+#Region "UmpleJudetEn"
     ''' <summary>
     ''' Fills the visible list with county names in denjud order. UmpleJudetEnC must use the same
     ''' order so that index i names the same county in both lists.

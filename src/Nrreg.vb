@@ -26,7 +26,7 @@ Public Class Nrreg
         End If
         txtnrrcf2i.Text = vnrreg2
     End Sub
-    Private Sub NrregCF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Nrreg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If p.fc.res = 0 Then
             Me.Text = denumire
             IncarcaV()

@@ -477,9 +477,9 @@ Public Class ParentEn
       ' form closes.
       sFile = FileIO.SpecialDirectories.Temp & "\file.htm"
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
-      Dim s As New BufferedStream(fs)
+      Dim bs As New BufferedStream(fs)
       ' Unicode writes UTF-16 with a byte order mark, which lets the browser detect the encoding.
-      sw = New StreamWriter(s, System.Text.Encoding.Unicode)
+      sw = New StreamWriter(bs, System.Text.Encoding.Unicode)
 
       sw.WriteLine("<html>")
       sw.WriteLine("<head>")
@@ -598,31 +598,31 @@ Public Class ParentEn
           sw.WriteLine("          <td class='left'>Fax number</td>")
           sw.WriteLine("          <td>" & drsc(10).ToString.Trim & "</td>")
           sw.WriteLine("      </tr>")
-          Dim Dc = drsc(11).ToString.Trim.Replace(" ", "").Split(";")
+          Dim email = drsc(11).ToString.Trim.Replace(" ", "").Split(";")
           sw.WriteLine("      <tr>")
           sw.WriteLine("          <td class='left'>E-mail</td>")
           sw.WriteLine("          <td>")
-          Dim headerCount = False
-          For Each str As String In Dc
-            If headerCount = True Then
+          Dim firstMail = False
+          For Each str As String In email
+            If firstMail = True Then
               sw.WriteLine("; ")
             End If
             sw.Write("<a href='mailto:" & str & "'>" & str & "</a>")
-            headerCount = True
+            firstMail = True
           Next
           sw.WriteLine("</td>")
           sw.WriteLine("      </tr>")
-          Dim Wc = drsc(12).ToString.Trim.Replace(" ", "").Split(";")
+          Dim web = drsc(12).ToString.Trim.Replace(" ", "").Split(";")
           sw.WriteLine("      <tr>")
           sw.WriteLine("          <td class='left'>Website</td>")
           sw.WriteLine("          <td>")
-          Dim headerCount2 = False
-          For Each str As String In Wc
-            If headerCount2 = True Then
+          Dim firstWeb = False
+          For Each str As String In web
+            If firstWeb = True Then
               sw.WriteLine("; ")
             End If
             sw.Write("<a href='http://" & str & "' target='_blank'>" & str & "</a>")
-            headerCount2 = True
+            firstWeb = True
           Next
           sw.WriteLine("</td>")
           sw.WriteLine("      </tr>")
@@ -720,7 +720,7 @@ Public Class ParentEn
   ''' </summary>
   Public Sub umpleraporttxt()
     Dim i As Integer = 0
-    Dim uval As Integer = 0
+    Dim contor As Integer = 0
     ' The worker thread changes the window's controls through Invoke, on the window's thread.
     Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
@@ -739,19 +739,19 @@ Public Class ParentEn
       Dim j As Integer
       sFile = vexp
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
-      Dim s As New BufferedStream(fs)
-      sw = New StreamWriter(s, System.Text.Encoding.Unicode)
+      Dim bs As New BufferedStream(fs)
+      sw = New StreamWriter(bs, System.Text.Encoding.Unicode)
       ' A first pass counts the checked rows so the progress bar maximum and the total are known
       ' before writing starts.
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
-          uval += 1
+          contor += 1
         End If
       Next
       Invoke(New MethodInvoker(Sub()
       Me.ToolStripProgressBar1.Minimum = 0
-      Me.ToolStripProgressBar1.Maximum = uval
-      it.Text = uval
+      Me.ToolStripProgressBar1.Maximum = contor
+      it.Text = contor
       End Sub))
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
@@ -884,7 +884,7 @@ Public Class ParentEn
   Public Sub umpleraportmdb()
 
   Dim i As Integer = 0
-    Dim uval As Integer = 0
+    Dim contor As Integer = 0
     ' The worker thread changes the window's controls through Invoke, on the window's thread.
     Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
@@ -905,14 +905,14 @@ Public Class ParentEn
     Dim j As Integer
     For j = 0 To dg.Rows.Count - 1
       If dg.Item(0, j).Value = True Then
-        uval += 1
+        contor += 1
       End If
     Next
 
     Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Minimum = 0
-    Me.ToolStripProgressBar1.Maximum = uval
-    it.Text = uval
+    Me.ToolStripProgressBar1.Maximum = contor
+    it.Text = contor
     End Sub))
 
 
@@ -1446,7 +1446,7 @@ Public Class ParentEn
   ''' </summary>
   Public Sub umpleraportxls()
     Dim i As Integer = 0
-    Dim uval As Integer = 0
+    Dim contor As Integer = 0
     ' The worker thread changes the window's controls through Invoke, on the window's thread.
     Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
@@ -1465,18 +1465,18 @@ Public Class ParentEn
       Dim j As Integer
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
-          uval += 1
+          contor += 1
         End If
       Next
       Invoke(New MethodInvoker(Sub()
       Me.ToolStripProgressBar1.Minimum = 0
-      Me.ToolStripProgressBar1.Maximum = uval
-      it.Text = uval
+      Me.ToolStripProgressBar1.Maximum = contor
+      it.Text = contor
       End Sub))
       sFile = vexp
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
-      Dim s As New BufferedStream(fs)
-      sw = New StreamWriter(s, System.Text.Encoding.Unicode)
+      Dim bs As New BufferedStream(fs)
+      sw = New StreamWriter(bs, System.Text.Encoding.Unicode)
       sw.WriteLine("<html>")
       sw.WriteLine("<head>")
       sw.WriteLine("<title></title>")
@@ -1636,7 +1636,7 @@ Public Class ParentEn
   ''' </summary>
   Public Sub umpleraport()
     Dim i As Integer = 0
-    Dim uval As Integer = 0
+    Dim contor As Integer = 0
     ' The worker thread changes the window's controls through Invoke, on the window's thread.
     Invoke(New MethodInvoker(Sub()
     Me.ToolStripProgressBar1.Value = 0
@@ -1655,18 +1655,18 @@ Public Class ParentEn
       Dim j As Integer
       For j = 0 To dg.Rows.Count - 1
         If dg.Item(0, j).Value = True Then
-          uval += 1
+          contor += 1
         End If
       Next
       Invoke(New MethodInvoker(Sub()
       Me.ToolStripProgressBar1.Minimum = 0
-      Me.ToolStripProgressBar1.Maximum = uval
-      it.Text = uval
+      Me.ToolStripProgressBar1.Maximum = contor
+      it.Text = contor
       End Sub))
       sFile = vexp
       Dim fs As New FileStream(sFile, FileMode.Create, FileAccess.Write)
-      Dim s As New BufferedStream(fs)
-      sw = New StreamWriter(s, System.Text.Encoding.Unicode)
+      Dim bs As New BufferedStream(fs)
+      sw = New StreamWriter(bs, System.Text.Encoding.Unicode)
 
       sw.WriteLine("<html>")
       sw.WriteLine("<head>")
@@ -1882,17 +1882,17 @@ Public Class ParentEn
     ' The export methods run on MyThreadExport, which reads dg itself and changes dg, the status
     ' labels and the progress bar through Invoke, on this window's thread.
     Control.CheckForIllegalCrossThreadCalls = False
-    Dim vval As Integer = 0
+    Dim i As Integer = 0
     dg.EndEdit()
-    Dim actn As Integer
-    For actn = 0 To dg.Rows.Count - 1
-      If dg.Item(0, actn).Value = True Then
-        vval += 1
+    Dim j As Integer
+    For j = 0 To dg.Rows.Count - 1
+      If dg.Item(0, j).Value = True Then
+        i += 1
       End If
     Next
     ' With nothing checked the export stops here, before the file dialog opens.
-    If vval = 0 Then
-      MessageBox.Show("At least one company must be selected", CStr(vval) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    If i = 0 Then
+      MessageBox.Show("At least one company must be selected", CStr(i) + " records exported ", MessageBoxButtons.OK, MessageBoxIcon.Information)
       Exit Sub
     End If
     objSaveFileDialog = New SaveFileDialog
@@ -1950,7 +1950,7 @@ Public Class ParentEn
   ''' Abort raises ThreadAbortException in the worker, whose Finally block still runs and reports
   ''' the stopped export.
   ''' </summary>
-  Private Sub ToolStripSplitButton1_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles stope.ButtonClick
+  Private Sub stope_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles stope.ButtonClick
     Try
     narata()
     ' For Access, the rows already staged in the text file are imported before it is deleted, so a

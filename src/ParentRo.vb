@@ -2022,8 +2022,8 @@ Public Class ParentRo
         End If
     End Sub
 #End Region
-#Region "ToolStripSplitButton1-STOP eXport"
-    Private Sub ToolStripSplitButton1_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles stope.ButtonClick
+#Region "stope-STOP eXport"
+    Private Sub stope_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles stope.ButtonClick
         Try
             narata()
             ' The cleanup depends on the extension of the file chosen in the last export dialog.
@@ -2098,15 +2098,15 @@ Public Class ParentRo
     
     Private Sub dg_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dg.KeyPress
         'cautare incremental
-        Dim b As Integer, c As String, d As Integer
-        ' c holds the single lowercased key character, so d is always 1.
-        c = Char.ToLower(e.KeyChar)
-        d = c.Length
+        Dim i As Integer, cuv As String, lu As Integer
+        ' cuv holds the single lowercased key character, so lu is always 1.
+        cuv = Char.ToLower(e.KeyChar)
+        lu = cuv.Length
         ' The first row in dv whose trimmed name starts with that character becomes current. With
         ' no match, the position stays where it is.
-        For b = 0 To dv.Count() - 1
-            If dv(b)(2).ToString.Trim.ToLower.Length >= d And dv(b)(2).ToString.Trim.ToLower.Substring(0, d) = c Then
-                BindingSource1.Position = b
+        For i = 0 To dv.Count() - 1
+            If dv(i)(2).ToString.Trim.ToLower.Length >= lu And dv(i)(2).ToString.Trim.ToLower.Substring(0, lu) = cuv Then
+                BindingSource1.Position = i
                 Exit For
             End If
         Next
