@@ -23,10 +23,8 @@ Public Class Foju
         s = "select trim(foju) +' - '+rtrim(denfoju) as formaju from nomfoju "
         com = New OleDb.OleDbCommand(s, Pro_Business_Romania.p.con)
         reader = com.ExecuteReader
-        Dim cc As Integer = 0
         Do While reader.Read
             cbl1.Items.Add(reader(0).ToString, False)
-            cc += 1
         Loop
         reader.Close()
 
@@ -139,7 +137,6 @@ Public Class Foju
                 cbli = cbli + 1
                 pos = cbl1.Items(i).IndexOf("-")
                 tempnume = cbl1.Items(i).Substring(0, pos)
-                tempdesc = cbl1.Items(i).Substring(pos + 1, cbl1.Items(i).ToString.Length - 1 - pos)
                 si = si & tempnume & ","
                 sicod = sicod & "'" & tempnume & "',"
             End If

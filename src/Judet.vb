@@ -30,10 +30,8 @@ Public Class Judet
         s = "select rtrim(denjud) from jud order by denjud"
         com = New OleDbCommand(s, Pro_Business_Romania.p.con)
         reader = com.ExecuteReader()
-        Dim k As Integer = 0
         While reader.Read
             cbl1.Items.Add(reader.Item(0).ToString, False)
-            k = k + 1
         End While
         reader.Close()
     End Sub
@@ -46,10 +44,8 @@ Public Class Judet
         s = "select jude from jud order by denjud"
         com = New OleDbCommand(s, Pro_Business_Romania.p.con)
         reader = com.ExecuteReader()
-        Dim k As Integer = 0
         While reader.Read
             cbl2.Items.Add(reader.Item(0).ToString, False)
-            k = k + 1
         End While
         reader.Close()
     End Sub

@@ -24,10 +24,8 @@ Public Class JudetEn
         s = "select rtrim(denjud) from jud order by denjud"
         com = New OleDb.OleDbCommand(s, Pro_Business_Romania.p.con)
         reader = com.ExecuteReader
-        Dim i As Integer = 0
         While reader.Read
             cbl1.Items.Add(reader.Item(0).ToString, False)
-            i = i + 1
         End While
         reader.Close()
     End Sub
@@ -38,14 +36,11 @@ Public Class JudetEn
     ''' is read from cbl2 at the same index.
     ''' </summary>
     Private Sub UmpleJudetEnC()
-        Dim i As Integer
         s = "select jude from jud order by denjud"
         com = New OleDb.OleDbCommand(s, Pro_Business_Romania.p.con)
         reader = com.ExecuteReader
-        i = 0
         While reader.Read
             cbl2.Items.Add(reader.Item(0).ToString, False)
-            i = i + 1
         End While
         reader.Close()
     End Sub

@@ -918,13 +918,11 @@ Public Class ParentEn
 
     Dim tbl As ADOX.Table
     Dim cat As ADOX.Catalog
-    Dim idx As ADOX.Index
     Dim sConn As String
 
 
     cat = New ADOX.Catalog
     tbl = New ADOX.Table
-    idx = New ADOX.Index
 
     ' An existing file gets the new table added to it. Otherwise ADOX creates the database file
     ' first.

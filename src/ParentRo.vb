@@ -923,18 +923,15 @@ Public Class ParentRo
             ' reports how far it got. The other export methods close with the same check.
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Export reusit", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Export reusit", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 Cursor = Cursors.Default
                 MyThreadExport = Nothing
                 narata()
             Else
-                Dim re As DialogResult
-                re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             dg.Enabled = True
             End Sub))
@@ -982,7 +979,6 @@ Public Class ParentRo
 
             Dim CatalogA As New ADOX.Catalog()
             Dim TableA As New ADOX.Table()
-            Dim IndexA As New ADOX.Index
             Dim sConnect As String
             sConnect = ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cale)
             ' An existing Access file only gets the new table added. A missing file is first
@@ -1457,11 +1453,9 @@ Public Class ParentRo
             BeginInvoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Export reusit ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Export reusit ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 dg.Enabled = True
                 Cursor = Cursors.Default
@@ -1470,8 +1464,7 @@ Public Class ParentRo
 
                 narata()
             Else
-                Dim re As DialogResult
-                re = MessageBox.Show("Export oprit ", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Export oprit ", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             ' The temp text file is removed whether the run finished, was stopped or failed.
             System.IO.File.Delete(FileIO.SpecialDirectories.Temp & "\ProBusiness.txt")
@@ -1667,11 +1660,9 @@ Public Class ParentRo
             BeginInvoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Export reusit", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Export reusit", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 dg.Enabled = True
                 Cursor = Cursors.Default
@@ -1679,8 +1670,7 @@ Public Class ParentRo
                 narata()
             Else
                 ii.Text = i
-                Dim re As DialogResult
-                re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             End Sub))
         End Try
@@ -1933,19 +1923,16 @@ Public Class ParentRo
             BeginInvoke(New MethodInvoker(Sub()
             If Convert.ToInt32(ii.Text) = Convert.ToInt32(it.Text) Then
                 If i = 0 Then
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
-                    Dim rew As DialogResult
-                    rew = MessageBox.Show("Export reusit", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Export reusit", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
                 dg.Enabled = True
                 Cursor = Cursors.Default
                 MyThreadExport = Nothing
                 narata()
             Else
-                Dim re As DialogResult
-                re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
             End Sub))
         End Try
@@ -1966,8 +1953,7 @@ Public Class ParentRo
         Next
         ' With no ticked firm the message is shown and no file dialog opens.
         If i = 0 Then
-            Dim re As DialogResult
-            re = MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("Atentie! Pentru a realiza exportul trebuie sa selectati cel putin o firma ", i & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
         objSaveFileDialog = New SaveFileDialog()
@@ -2044,8 +2030,7 @@ Public Class ParentRo
                 Cn.Close()
                 System.IO.File.Delete(FileIO.SpecialDirectories.Temp & "\ProBusiness.txt")
                 If Convert.ToInt32(ii.Text) <> Convert.ToInt32(it.Text) Then
-                    Dim re As DialogResult
-                    re = MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Export oprit", ii.Text & " inregistrari exportate ", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     dg.Enabled = True
                     Cursor = Cursors.Default
                 End If

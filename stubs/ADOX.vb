@@ -100,7 +100,4 @@ Namespace Global.ADOX
     Public Class [Property]
         Public Property Value As Object
     End Class
-
-    Public Class Index
-    End Class
 End Namespace
