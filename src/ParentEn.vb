@@ -1104,26 +1104,18 @@ Public Class ParentEn
             vFoJuAc = drc(2).ToString
             If vFoJuAc.Trim = String.Empty Then
               vFoJuAc = String.Empty
-            Else
-              vFoJuAc = vFoJuAc
             End If
             vNrRegAc = drc(3).ToString
             If vNrRegAc.Trim() = "/0/0/0" Then
               vNrRegAc = String.Empty
-            Else
-              vNrRegAc = vNrRegAc
             End If
             vCodFiscalAc = drc(4).ToString
             If vCodFiscalAc.Trim() = "0" Then
               vCodFiscalAc = String.Empty
-            Else
-              vCodFiscalAc = vCodFiscalAc
             End If
             vNrAngAc = drc(5).ToString
             If vNrAngAc.Trim() = "0" Then
               vNrAngAc = String.Empty
-            Else
-              vNrAngAc = vNrAngAc
             End If
             ' Zero amounts become empty. Other amounts get " RON " appended without number
             ' formatting: "5000" becomes "5000 RON ".
@@ -1189,28 +1181,18 @@ Public Class ParentEn
             vAp = "Ap: " & drsc(7).ToString.Trim
             If drsc(3).ToString.Trim = String.Empty Then
               vNr = String.Empty
-            Else
-              vNr = vNr
             End If
             If drsc(4).ToString.Trim = String.Empty Then
               vBl = String.Empty
-            Else
-              vBl = vBl
             End If
             If drsc(5).ToString.Trim = String.Empty Then
               vSc = String.Empty
-            Else
-              vSc = vSc
             End If
             If drsc(6).ToString.Trim = String.Empty Then
               vEt = String.Empty
-            Else
-              vEt = vEt
             End If
             If drsc(7).ToString.Trim = String.Empty Then
               vAp = String.Empty
-            Else
-              vAp = vAp
             End If
             ' Several address rows of one company are joined into one field, with each value
             ' preceded by a tab. The leading tab is cut off after the loop.
@@ -1290,23 +1272,15 @@ Public Class ParentEn
             vEmailCAc = "Email: " & drssc(4).ToString.Trim
             If drssc(1).ToString.Trim = String.Empty Then
               vFunctiaAc = String.Empty
-            Else
-              vFunctiaAc = vFunctiaAc
             End If
             If drssc(2).ToString.Trim = String.Empty Then
               vTelCAc = String.Empty
-            Else
-              vTelCAc = vTelCAc
             End If
             If drssc(3).ToString.Trim = String.Empty Then
               vTelmCAc = String.Empty
-            Else
-              vTelmCAc = vTelmCAc
             End If
             If drssc(4).ToString.Trim = String.Empty Then
               vEmailCAc = String.Empty
-            Else
-              vEmailCAc = vEmailCAc
             End If
             vContactAc = vContactAc & vbTab & drssc(0).ToString.Trim & vFunctiaAc
           Loop
@@ -1344,18 +1318,12 @@ Public Class ParentEn
             End If
             If drsssc(0).ToString = String.Empty Then
               vCodCaenAc = String.Empty
-            Else
-              vCodCaenAc = vCodCaenAc
             End If
             If drsssc(1).ToString = String.Empty Then
               vActivitateCaenCodAc = String.Empty
-            Else
-              vActivitateCaenCodAc = vActivitateCaenCodAc
             End If
             If drsssc(2).ToString = String.Empty Then
               vActivitateCaenDescAc = String.Empty
-            Else
-              vActivitateCaenDescAc = vActivitateCaenDescAc
             End If
             If drsssc(2).ToString = "".Trim Then
               vActivitateCaenAc = vActivitateCaenCodAc

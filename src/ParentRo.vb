@@ -1129,22 +1129,16 @@ Public Class ParentRo
                             vFoJuAc = drc(2).ToString
                             If vFoJuAc.Trim = String.Empty Then
                                 vFoJuAc = String.Empty
-                            Else
-                                vFoJuAc = vFoJuAc
                             End If
                             vNrRegAc = drc(3).ToString
                             ' The register value /0/0/0 and the fiscal code "0" are stored as
                             ' empty fields.
                             If vNrRegAc.Trim = "/0/0/0" Then
                                 vNrRegAc = String.Empty
-                            Else
-                                vNrRegAc = vNrRegAc
                             End If
                             vCodFiscalAc = drc(4).ToString
                             If vCodFiscalAc.Trim = "0" Then
                                 vCodFiscalAc = String.Empty
-                            Else
-                                vCodFiscalAc = vCodFiscalAc
                             End If
                             vNrAngAc = drc(5).ToString
                             ' A zero for employees, capital, turnover or profit is stored as
@@ -1152,8 +1146,6 @@ Public Class ParentRo
                             ' trailing space.
                             If vNrAngAc.Trim = "0" Then
                                 vNrAngAc = String.Empty
-                            Else
-                                vNrAngAc = vNrAngAc
                             End If
                             vcsAc = drc(6).ToString
                             If vcsAc.Trim = "0" Then
@@ -1229,28 +1221,18 @@ Public Class ParentRo
                             vAp = "Ap: " & drsc(7).ToString.Trim
                             If drsc(3).ToString.Trim = String.Empty Then
                                 vNr = String.Empty
-                            Else
-                                vNr = vNr
                             End If
                             If drsc(4).ToString.Trim = String.Empty Then
                                 vBl = String.Empty
-                            Else
-                                vBl = vBl
                             End If
                             If drsc(5).ToString.Trim = String.Empty Then
                                 vSc = String.Empty
-                            Else
-                                vSc = vSc
                             End If
                             If drsc(6).ToString.Trim = String.Empty Then
                                 vEt = String.Empty
-                            Else
-                                vEt = vEt
                             End If
                             If drsc(7).ToString.Trim = String.Empty Then
                                 vAp = String.Empty
-                            Else
-                                vAp = vAp
                             End If
                             ' Values from several address rows are joined, each preceded by a tab.
                             ' The first tab is cut after the loop, so two rows giving A and B end
@@ -1332,23 +1314,15 @@ Public Class ParentRo
                             vEmailCAc = "Email: " & drssc(4).ToString.Trim
                             If drssc(1).ToString.Trim = String.Empty Then
                                 vFunctiaAc = String.Empty
-                            Else
-                                vFunctiaAc = vFunctiaAc
                             End If
                             If drssc(2).ToString.Trim = String.Empty Then
                                 vTelCAc = String.Empty
-                            Else
-                                vTelCAc = vTelCAc
                             End If
                             If drssc(3).ToString.Trim = String.Empty Then
                                 vTelmCAc = String.Empty
-                            Else
-                                vTelmCAc = vTelmCAc
                             End If
                             If drssc(4).ToString.Trim = String.Empty Then
                                 vEmailCAc = String.Empty
-                            Else
-                                vEmailCAc = vEmailCAc
                             End If
                             vContactAc = vContactAc & vbTab & drssc(0).ToString.Trim & vFunctiaAc
                         End While
@@ -1378,18 +1352,12 @@ Public Class ParentRo
                             vActivitateCaenDescAc = " : " & drsssc(2).ToString.Replace("""", """""")
                             If drsssc(0).ToString = String.Empty Then
                                 vCodCaenAc = String.Empty
-                            Else
-                                vCodCaenAc = vCodCaenAc
                             End If
                             If drsssc(1).ToString = String.Empty Then
                                 vActivitateCaenCodAc = String.Empty
-                            Else
-                                vActivitateCaenCodAc = vActivitateCaenCodAc
                             End If
                             If drsssc(2).ToString = String.Empty Then
                                 vActivitateCaenDescAc = String.Empty
-                            Else
-                                vActivitateCaenDescAc = vActivitateCaenDescAc
                             End If
                             If drsssc(2).ToString = "".Trim Then
                                 vActivitateCaenAc = vActivitateCaenCodAc
