@@ -65,8 +65,8 @@ Public Class Judet
                 If strArray(j) = tempnume Then
                     cbl1.SetItemCheckState(i, CheckState.Checked)
                     cbli = cbli + 1
-                    sicod = sicod & cbl2.Items(i) & "" & ","
-                    si = si & cbl1.Items(i) & "" & ","
+                    sicod = sicod & cbl2.Items(i) & ","
+                    si = si & cbl1.Items(i) & ","
                     ' Changing SelectedIndex also raises SelectedIndexChanged, which rebuilds si,
                     ' sicod and cbli from every ticked item in list order.
                     cbl1.SelectedIndex = i
@@ -104,8 +104,8 @@ Public Class Judet
         For i = 0 To cbl1.Items.Count - 1
             If cbl1.GetItemCheckState(i) = CheckState.Checked Then
                 cbli = cbli + 1
-                sicod = sicod & cbl2.Items(i) & "" & ","
-                si = si & cbl1.Items(i) & "" & ","
+                sicod = sicod & cbl2.Items(i) & ","
+                si = si & cbl1.Items(i) & ","
             End If
         Next
     End Sub

@@ -63,8 +63,8 @@ Public Class JudetEn
                 If s(j) = tempnume Then
                     cbl1.SetItemCheckState(i, CheckState.Checked)
                     cbli = cbli + 1
-                    sicod = sicod & cbl2.Items(i) & "" & ","
-                    si = si & cbl1.Items(i) & "" & ","
+                    sicod = sicod & cbl2.Items(i) & ","
+                    si = si & cbl1.Items(i) & ","
                     cbl1.SelectedIndex = i
                 End If
             Next
@@ -101,8 +101,8 @@ Public Class JudetEn
         For i = 0 To cbl1.Items.Count - 1
             If cbl1.GetItemCheckState(i) = CheckState.Checked Then
                 cbli = cbli + 1
-                sicod = sicod & cbl2.Items(i) & "" & ","
-                si = si & cbl1.Items(i) & "" & ","
+                sicod = sicod & cbl2.Items(i) & ","
+                si = si & cbl1.Items(i) & ","
             End If
         Next
     End Sub

@@ -301,12 +301,11 @@ Public Class ParentEn
     ii.Visible = False
     it.Visible = False
     stope.Visible = False
-    ' Width is an Integer, so the string "0" is converted.
-    exp.Width = "0"
-    din.Width = "0"
-    ii.Width = "0"
-    it.Width = "0"
-    stope.Width = "0"
+    exp.Width = 0
+    din.Width = 0
+    ii.Width = 0
+    it.Width = 0
+    stope.Width = 0
   End Sub
   Private Sub ParentEn_Load(sender As Object, e As EventArgs) Handles MyBase.Load
     ' The panel stays hidden while the grid fills and the window maximizes.
@@ -579,7 +578,7 @@ Public Class ParentEn
           End While
           ' Each part is added only when it has text. Example: street "Main", Nr "5", city "X",
           ' county "Y", code "012345" gives "Main Nr. 5, X, Y, 012345".
-          Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+          Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim()))
 
           sw.WriteLine("      <tr>")
           sw.WriteLine("          <td class='header' colspan='2'>Contact Information</td>")
@@ -791,7 +790,7 @@ Public Class ParentEn
               While vCodp.Length < 6
                 vCodp = "0" + vCodp
               End While
-              Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+              Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim()))
               sw.WriteLine("Address:" & vbTab & vbTab & vAdresaF)
               sw.WriteLine("Phone number:" & vbTab & vbTab & drsc(9).ToString.Trim)
               sw.WriteLine("Fax number:" & vbTab & vbTab & drsc(10).ToString.Trim)
@@ -1099,7 +1098,7 @@ Public Class ParentEn
             Else
               ' Double quotes are doubled so the value stays one field inside the quoted line the
               ' text driver reads.
-              vNumeFirmaAc = vNumeFirmaAc.ToString.Replace("""", """""") 'definit aici pt ca apare in adresa juridica
+              vNumeFirmaAc = vNumeFirmaAc.Replace("""", """""") 'definit aici pt ca apare in adresa juridica
             End If
             vFoJuAc = drc(2).ToString
             If vFoJuAc.Trim = String.Empty Then
@@ -1142,13 +1141,13 @@ Public Class ParentEn
             If vtopjAc.Trim = String.Empty Then
               vtopjAc = String.Empty
             Else
-              vtopjAc = vtopjAc.ToString.Replace("""", """""") 'definit aici pt ca apare in adresa juridica
+              vtopjAc = vtopjAc.Replace("""", """""") 'definit aici pt ca apare in adresa juridica
             End If
             vtopAc = drc(9).ToString
             If vtopAc.Trim = String.Empty Then
               vtopAc = String.Empty
             Else
-              vtopAc = vtopAc.ToString.Replace("""", """""") 'definit aici pt ca apare in adresa juridica
+              vtopAc = vtopAc.Replace("""", """""") 'definit aici pt ca apare in adresa juridica
             End If
           Loop
           drc.Close()
@@ -1325,7 +1324,7 @@ Public Class ParentEn
             If drsssc(2).ToString = String.Empty Then
               vActivitateCaenDescAc = String.Empty
             End If
-            If drsssc(2).ToString = "".Trim Then
+            If drsssc(2).ToString = String.Empty Then
               vActivitateCaenAc = vActivitateCaenCodAc
             Else
               vActivitateCaenAc = vActivitateCaenCodAc & vActivitateCaenDescAc
@@ -1501,7 +1500,7 @@ Public Class ParentEn
               While vCodp.Length < 6
                 vCodp = "0" + vCodp
               End While
-              Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+              Dim vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim()))
               sw.WriteLine("<td>" & vAdresaF & "</td>")
               sw.WriteLine("<td>" & drsc(9).ToString.Trim & "</td>")
               sw.WriteLine("<td>" & drsc(10).ToString.Trim & "</td>")
@@ -1713,7 +1712,7 @@ Public Class ParentEn
               While vCodp.Length < 6
                 vCodp = "0" + vCodp
               End While
-              vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim())) + String.Empty
+              vAdresaF = (If(String.IsNullOrEmpty(vStr.Trim()), String.Empty, vStr.Trim())) + (If(String.IsNullOrEmpty(vNr.Trim()), String.Empty, " Nr. " + vNr.Trim())) + (If(String.IsNullOrEmpty(vBl.Trim()), String.Empty, " Bl. " + vBl.Trim())) + (If(String.IsNullOrEmpty(vSc.Trim()), String.Empty, " Sc. " + vSc.Trim())) + (If(String.IsNullOrEmpty(vEt.Trim()), String.Empty, " Et. " + vEt.Trim())) + (If(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " + vAp.Trim())) + (If(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " + vLocal.Trim())) + (If(String.IsNullOrEmpty(vCounty.Trim()), String.Empty, ", " + vCounty.Trim())) + (If(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " + vCodp.Trim()))
 
               sw.WriteLine("      <tr>")
               sw.WriteLine("          <td class='header' colspan='2'>Contact Information</td>")
@@ -1879,33 +1878,28 @@ Public Class ParentEn
           ' A background thread does not keep the process running after the form closes.
           MyThreadExport.IsBackground = True
           MyThreadExport.Start()
-          vexp = objSaveFileDialog.FileName
         ElseIf Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower() = "mdb" Then
           MyThreadExport = New System.Threading.Thread(AddressOf umpleraportmdb)
           ' cale and nt are read by umpleraportmdb, so they are set before Start.
           cale = objSaveFileDialog.FileName
           ' The table name comes from the clock with no zero padding. Example: 5 March at 14:07:09
-          ' gives "ProBusiness351479". The clock is read once, so both assignments give the name of
-          ' the table that the worker makes.
+          ' gives "ProBusiness351479". The clock is read once, so that all five parts come from the
+          ' same moment.
           Dim acum = Now
           nt = "ProBusiness" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
           MyThreadExport.IsBackground = True
           MyThreadExport.Start()
-          cale = objSaveFileDialog.FileName
-          nt = "ProBusiness" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
        ElseIf Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower() = "xls" Then
           MyThreadExport = New System.Threading.Thread(AddressOf umpleraportxls)
           vexp = objSaveFileDialog.FileName
           MyThreadExport.IsBackground = True
           MyThreadExport.Start()
-          vexp = objSaveFileDialog.FileName
         Else
 
           MyThreadExport = New System.Threading.Thread(AddressOf umpleraport)
           vexp = objSaveFileDialog.FileName
           MyThreadExport.IsBackground = True
           MyThreadExport.Start()
-          vexp = objSaveFileDialog.FileName
 
         End If
       Catch ex As Exception

@@ -321,11 +321,11 @@ Public Class ParentRo
         ii.Visible = False
         it.Visible = False
         stope.Visible = False
-        exp.Width = "0"
-        din.Width = "0"
-        ii.Width = "0"
-        it.Width = "0"
-        stope.Width = "0"
+        exp.Width = 0
+        din.Width = 0
+        ii.Width = 0
+        it.Width = 0
+        stope.Width = 0
     End Sub
     Private Sub ParentRo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The panel stays hidden while the list loads and is shown once the window is maximised.
@@ -620,7 +620,7 @@ Public Class ParentRo
                         IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
                         IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
                         IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                        IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                        IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim())
 
 
                     sw.WriteLine("      <tr>")
@@ -852,7 +852,7 @@ Public Class ParentRo
                                 IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
                                 IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
                                 IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim())
 
                             ' The tab counts line the values up at column 24 with 8-column tab stops.
                             ' "Adresa:" has 7 characters and needs three tabs; "Telefon:" has 8 and
@@ -980,7 +980,7 @@ Public Class ParentRo
             Dim CatalogA As New ADOX.Catalog()
             Dim TableA As New ADOX.Table()
             Dim sConnect As String
-            sConnect = ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cale)
+            sConnect = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cale
             ' An existing Access file only gets the new table added. A missing file is first
             ' created as a Jet 4.0 database.
             If System.IO.File.Exists(cale) = True Then
@@ -1124,7 +1124,7 @@ Public Class ParentRo
                                 ' Quotes inside a value are doubled, so a name that contains "X"
                                 ' is written as ""X"" and stays inside its quoted field in the
                                 ' delimited file.
-                                vNumeFirmaAc = vNumeFirmaAc.ToString.Replace("""", """""")
+                                vNumeFirmaAc = vNumeFirmaAc.Replace("""", """""")
                             End If
                             vFoJuAc = drc(2).ToString
                             If vFoJuAc.Trim = String.Empty Then
@@ -1169,13 +1169,13 @@ Public Class ParentRo
                             If vtopjAc.Trim = String.Empty Then
                                 vtopjAc = String.Empty
                             Else
-                                vtopjAc = vtopjAc.ToString.Replace("""", """""")
+                                vtopjAc = vtopjAc.Replace("""", """""")
                             End If
                             vtopAc = drc(9).ToString
                             If vtopAc.Trim = String.Empty Then
                                 vtopAc = String.Empty
                             Else
-                                vtopAc = vtopAc.ToString.Replace("""", """""")
+                                vtopAc = vtopAc.Replace("""", """""")
                             End If
                         End While
                         drc.Close()
@@ -1359,7 +1359,7 @@ Public Class ParentRo
                             If drsssc(2).ToString = String.Empty Then
                                 vActivitateCaenDescAc = String.Empty
                             End If
-                            If drsssc(2).ToString = "".Trim Then
+                            If drsssc(2).ToString = String.Empty Then
                                 vActivitateCaenAc = vActivitateCaenCodAc
                             Else
                                 vActivitateCaenAc = vActivitateCaenCodAc & vActivitateCaenDescAc
@@ -1551,7 +1551,7 @@ Public Class ParentRo
                                 IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
                                 IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
                                 IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim())
 
                             sw.WriteLine("<td>" & vAdresa & "</td>")
                             sw.WriteLine("<td>" & drsc(9).ToString.Trim() & "</td>")
@@ -1774,7 +1774,7 @@ Public Class ParentRo
                                 IIf(String.IsNullOrEmpty(vAp.Trim()), String.Empty, " Ap. " & vAp.Trim()) & _
                                 IIf(String.IsNullOrEmpty(vLocal.Trim()), String.Empty, ", " & vLocal.Trim()) & _
                                 IIf(String.IsNullOrEmpty(vJudet.Trim()), String.Empty, ", " & vJudet.Trim()) & _
-                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim()) & String.Empty
+                                IIf(String.IsNullOrEmpty(vCodp.Trim()), String.Empty, ", " & vCodp.Trim())
 
                             sw.WriteLine("      <tr>")
                             sw.WriteLine("          <td class='header' colspan='2'>Coordonate</td>")
@@ -1943,7 +1943,6 @@ Public Class ParentRo
                     ' A background thread does not keep the process alive once the form closes.
                     MyThreadExport.IsBackground = True
                     MyThreadExport.Start()
-                    vexp = objSaveFileDialog.FileName
                 ElseIf Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower = "mdb" Then
                     MyThreadExport = New Thread(AddressOf umpleraportmdb)
                     ' cale and nt are set before Start; the worker uses them to open or create the
@@ -1951,25 +1950,21 @@ Public Class ParentRo
                     cale = objSaveFileDialog.FileName
                     ' The table name is the fixed prefix followed by the current month, day, hour,
                     ' minute and second, each written without padding. The clock is read once, so
-                    ' both assignments give the name of the table that the worker makes.
+                    ' that all five come from the same moment.
                     Dim acum = Now
                     nt = "ProBusiness2013" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
                     MyThreadExport.IsBackground = True
                     MyThreadExport.Start()
-                    cale = objSaveFileDialog.FileName
-                    nt = "ProBusiness2013" & acum.Month & acum.Day & acum.Hour & acum.Minute & acum.Second
                 ElseIf Microsoft.VisualBasic.Right(objSaveFileDialog.FileName, 3).ToLower = "xls" Then
                     MyThreadExport = New Thread(AddressOf umpleraportxls)
                     vexp = objSaveFileDialog.FileName
                     MyThreadExport.IsBackground = True
                     MyThreadExport.Start()
-                    vexp = objSaveFileDialog.FileName
                 Else
                     MyThreadExport = New Thread(AddressOf umpleraport)
                     vexp = objSaveFileDialog.FileName
                     MyThreadExport.IsBackground = True
                     MyThreadExport.Start()
-                    vexp = objSaveFileDialog.FileName
                 End If
             Catch ex As Exception
             End Try
